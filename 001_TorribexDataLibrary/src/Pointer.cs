@@ -243,9 +243,8 @@ namespace Torribex.DataLibrary
 		public Pointer this[int index, int stride]
 		{
 			// Returns the address plus index times stride, e.g. 0x1000 with index 3 and stride 4
-			// gives 0x100C. The sum goes through int, so a 64-bit address that does not fit in 32
-			// bits makes this throw.
-			get { return (int)this + (index * stride); }
+			// gives 0x100C. The sum is taken in 64 bits, so any address of the process fits.
+			get { return (long)this + ((long)index * stride); }
 		}
 		#endregion
 
@@ -291,8 +290,7 @@ namespace Torribex.DataLibrary
 		/// <returns>A <see cref="Pointer"/> equal to the sum of the two elements.</returns>
 		public static Pointer operator +(Pointer a, Pointer b)
 		{
-			// Treats b as a byte offset added to a through the indexer, so both must convert to
-			// int.
+			// Treats b as a byte offset added to a through the indexer, so b must convert to int.
 			return a[b, 1];
 		}
 		#endregion
@@ -432,25 +430,14 @@ namespace Torribex.DataLibrary
 		/// <returns>A <see cref="String"/>.</returns>
 		public string ReadString(Encoding encoding)
 		{
-			byte value; string ret = "";
-
-			// Only single-byte encodings are accepted because each byte is decoded on its own; the
-			// thrown ArgumentException carries "encoding" as its message, not its parameter name.
-			if (!encoding.IsSingleByte)
-			{
-				throw new ArgumentException("encoding");
-			}
-
-			// Reads bytes up to the first zero byte, which is not included in the result. The
-			// offset is the current string length, which is valid only because each byte adds
-			// exactly one char. Reading stops at 0x8000 chars even without a terminator.
-			do
-			{
-				value = Marshal.ReadByte((IntPtr)this, ret.Length);
-				if (value != 0) ret += new String(encoding.GetChars(new byte[] { value }));
-			} while (value != 0 && ret.Length < 0x8000);
-
-			return ret;
+			// Reads bytes up to the first zero byte, which is not included in the result, and
+			// decodes them together, so multi-byte encodings work. Reading stops at 0x8000 bytes
+			// even without a terminator.
+			int length = 0;
+			while (length < 0x8000 && Marshal.ReadByte((IntPtr)this, length) != 0) length++;
+			byte[] bytes = new byte[length];
+			Marshal.Copy(this, bytes, 0, length);
+			return encoding.GetString(bytes);
 		}
 		/// <overloads>
 		/// <summary>Reads the actual size a <see cref="String"/> using the specified <see cref="Encoding"/> and at a given destOffset.</summary>

@@ -166,7 +166,7 @@ namespace Torribex.DataLibrary.ObjModel {
         /// with no space gives the whole line as Name and "" as ArgumentString. An empty or
         /// comment-only line gives "" for both.
         /// </summary>
-        private static void FromLine(String line, out String Name, out String ArgumentString) {
+        internal static void FromLine(String line, out String Name, out String ArgumentString) {
             line = CleanLine(line);
             // After trimming, a tab between keyword and arguments is not a split point, so the tab
             // and the arguments stay part of Name.

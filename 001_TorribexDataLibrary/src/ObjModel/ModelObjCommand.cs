@@ -1,4 +1,42 @@
+using System;
+using System.Linq;
+
 namespace Torribex.DataLibrary.ObjModel {
+    /// <summary>
+    /// Represents an obj instruction; a line is parsed as MaterialMtlCommand parses it.
+    /// </summary>
+    public class ModeObjCommand {
+        /// <summary>
+        /// Two entries per ModeObjCstype after none, in the enum's order: the name and its
+        /// capitalised form, e.g. "bmatrix", "Bmatrix", "bezier", "Bezier".
+        /// </summary>
+        internal static String[] CsTypes = Enum.GetNames(typeof(ModeObjCstype)).Skip(1).SelectMany(n => new[] { n, char.ToUpper(n[0]) + n.Substring(1) }).ToArray();
+        /// <summary>
+        /// The keyword of the instruction
+        /// </summary>
+        public String Name { get; set; }
+        /// <summary>
+        /// All the arguments of the command
+        /// </summary>
+        public String ArgumentString { get; set; }
+        /// <summary>
+        /// The instruction named by the keyword; unknown for any other word.
+        /// </summary>
+        public ModelObjInstruction Instruction {
+            get {
+                return Enum.IsDefined(typeof(ModelObjInstruction), this.Name) ? (ModelObjInstruction)Enum.Parse(typeof(ModelObjInstruction), this.Name) : ModelObjInstruction.unknown;
+            }
+        }
+        /// <summary>
+        /// Initializes an Obj Command from a .obj line
+        /// </summary>
+        public ModeObjCommand(String line) {
+            String Name, ArgumentString;
+            MaterialMtlCommand.FromLine(line, out Name, out ArgumentString);
+            this.Name = Name;
+            this.ArgumentString = ArgumentString;
+        }
+    }
     /// <summary>
     /// Enumeration of all valid .obj instructions.
     /// </summary>
