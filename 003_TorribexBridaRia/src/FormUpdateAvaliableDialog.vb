@@ -42,4 +42,12 @@ Public Class FormUpdateAvaliableDialog
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
+
+    ''' <summary>
+    ''' The dialog opens at start-up over the splash screen, so it is brought to the front.
+    ''' </summary>
+    Private Sub UpdateAvaliableDialog_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.TopMost = True
+        Me.Activate()
+    End Sub
 End Class

@@ -1,0 +1,3 @@
+Public Class FormLoadingDialog
+
+End Class
