@@ -1,0 +1,65 @@
+Imports Torribex.BridaRia.PatchUploader
+
+Public Class PatchTests
+    Implements IDisposable
+
+    Private ReadOnly store As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString(), "patches")).Parent.FullName
+
+    ''' <summary>A store of two patches: a.sfp changes ./a.bin at 2 and ./b.bin at 0, b.sfp ./b.bin at 1.</summary>
+    Public Sub New()
+        FormMain.svc.Url = store
+        SZSPatch.Save(New NewSzsFilePatch With {.Name = "First", .Author = "bob (1)", .Desc = "two", .Changes = {
+            New SzsFileChange With {.Path = "./a.bin", .Offset = 2, .Data = {&HAA, &HBB}}, New SzsFileChange With {.Path = "./b.bin", .Offset = 0, .Data = {9}}}}, IO.Path.Combine(store, "patches", "a.sfp"))
+        SZSPatch.Save(New NewSzsFilePatch With {.Name = "Second", .Author = "ann", .Desc = "one", .Changes = {
+            New SzsFileChange With {.Path = "./b.bin", .Offset = 1, .Data = {8}}}}, IO.Path.Combine(store, "patches", "b.sfp"))
+    End Sub
+
+    Private Shared Function Rows(ByVal dlg As FormServerSFPBrowserDialog) As IEnumerable(Of String)
+        Return dlg.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value)))
+    End Function
+
+    <Fact>
+    Public Sub BrowserListsTheStoresPatches()
+        Dim dlg As New FormServerSFPBrowserDialog
+        dlg.Show()
+        Assert.Equal({"First|bob (1)|2|two", "Second|ann|1|one"}, Rows(dlg))
+    End Sub
+
+    <Fact>
+    Public Sub DownloadedPatchImportsIntoTheArchive()
+        Dim archive As String = IO.Path.Combine(store, "course.szs"), sfp As String = IO.Path.Combine(store, "got.sfp")
+        IO.File.WriteAllBytes(archive, SZS.SaveFile(New List(Of SZSData) From {New SZSData With {.name = "./a.bin", .data = {1, 2, 3, 4, 5}}, New SZSData With {.name = "./b.bin", .data = {6, 7}}}, False))
+        Dim main As New FormMain
+        main.OpenFile(archive)
+        SZSPatch.Save(FormMain.svc.RetreiveN(0), sfp)
+        main.ImportPatch(sfp)
+        Assert.Equal({New Byte() {1, 2, &HAA, &HBB, 5}, New Byte() {9, 7}}, main.data.Select(Function(i) i.fullData))
+        Assert.True(main.fileHasChanged)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteAfterLogOnRemovesThePatch()
+        Dim settings = Global.Torribex.BridaRia.My.Settings, user As String = settings.Username, password As String = settings.Password
+        Try
+            settings.Username = "bob" : settings.Password = "pw"
+            Dim dlg As New FormServerSFPBrowserDialog
+            dlg.Show()
+            dlg.EntryBindingSource.Position = 0
+            dlg.DeleteToolStripMenuItem.PerformClick()
+            Assert.Equal({"Second|ann|1|one"}, Rows(dlg))
+            Assert.False(IO.File.Exists(IO.Path.Combine(store, "patches", "a.sfp")))
+        Finally
+            settings.Username = user : settings.Password = password : settings.Save()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UnreachableServerFailsTheList()
+        FormMain.svc.Url = "http://localhost:1/sfpservice.asmx"
+        Assert.Throws(Of Net.WebException)(Sub() Call New FormServerSFPBrowserDialog().DownloadList())
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        IO.Directory.Delete(store, True)
+    End Sub
+End Class
