@@ -55,17 +55,20 @@ Module Importer
         For Each c As Color In col
             If c.R < Rt Then
                 Rt = c.R
-            ElseIf c.R > R Then
+            End If
+            If c.R > R Then
                 R = c.R
             End If
             If c.G < Gt Then
                 Gt = c.G
-            ElseIf c.G > G Then
+            End If
+            If c.G > G Then
                 G = c.G
             End If
             If c.B < Bt Then
                 Bt = c.B
-            ElseIf c.B > B Then
+            End If
+            If c.B > B Then
                 B = c.B
             End If
             If c.A < At Then
@@ -114,9 +117,9 @@ Module Importer
             End If
             c3 = Color.FromArgb(r2, g2, b2)
 
-            r2 = c2.R - ((CInt(c1.R) - c2.R) / 3)
-            g2 = c2.G - ((CInt(c1.G) - c2.G) / 3)
-            b2 = c2.B - ((CInt(c1.B) - c2.B) / 3)
+            r2 = c2.R + ((CInt(c1.R) - c2.R) / 3)
+            g2 = c2.G + ((CInt(c1.G) - c2.G) / 3)
+            b2 = c2.B + ((CInt(c1.B) - c2.B) / 3)
 
             ' Color.FromArgb rejects components outside 0..255, so every derived value is clamped
             ' first.
