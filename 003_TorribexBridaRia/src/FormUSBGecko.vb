@@ -187,7 +187,7 @@ Public Class FormUSBGecko
             ' buffer.
             For i = 0 To data.Length - 24
                 If data(i) = &H55 And data(i + 1) = &H44 Then
-                    If data(0) = &H62 And data(1) = &H72 And data(2) = &H65 And data(3) = &H73 Then
+                    If data(i + 16) = &H62 And data(i + 17) = &H72 And data(i + 18) = &H65 And data(i + 19) = &H73 Then
                         ' The "0x" plus 8 hex digit prefix is what the extract and open handlers
                         ' parse back with Substring(2, 8), so the item text format must not
                         ' change.
