@@ -64,6 +64,8 @@ Public Class ModelTests
     Public Sub AddingLayerLowersSpace(vertexSpace As Integer, ok As Boolean)
         Dim file As String = IO.Path.GetTempFileName
         Image3x2().Save(file, Imaging.ImageFormat.Png)
+        ' Mono's file dialog opens on the desktop folder and stops with a message where it is missing.
+        IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
         Using form As New FormModelGenerator With {.IndexSpace = 30, .VertexSpace = vertexSpace, .tmpIndexSize = 2}
             form.Show()
             Dim t As New Timer With {.Interval = 100}
