@@ -46,6 +46,7 @@ namespace Torribex.Libraries.Tests
 		[InlineData("map_Kd -boost a.png", false)]
 		[InlineData("map_d -boost 2 a.png", false)]
 		[InlineData("map_Kd -cc off a.png", true)]
+		[InlineData("map_Kd -blendu on -mm 0 1 -boost 2 a.png", true)]
 		[InlineData("map_Kd -blendu maybe a.png", false)]
 		[InlineData("map_Ks -o 1 2 3 a.png", true)]
 		[InlineData("map_d -imfchan r a.png", true)]

@@ -343,25 +343,25 @@ namespace Torribex.DataLibrary.ObjModel {
                                 // -o, -s and -t need 5.
                                 if (arguments.Count - i < 3) return false;
                                 if (arguments[i + 1] != "on" && arguments[i + 1] != "off") return false;
-                                i += 2;
+                                i += 1;
                                 break;
                             case MaterialMtlTextureOptions.mm:
                                 if (arguments.Count - i < 4) return false;
                                 if (!AllFloats(arguments, i + 1, i + 3)) return false;
-                                i += 3;
+                                i += 2;
                                 break;
                             case MaterialMtlTextureOptions.o:
                             case MaterialMtlTextureOptions.s:
                             case MaterialMtlTextureOptions.t:
                                 if (arguments.Count - i < 5) return false;
                                 if (!AllFloats(arguments, i + 1, i + 4)) return false;
-                                i += 4;
+                                i += 3;
                                 break;
                             case MaterialMtlTextureOptions.boost:
                             case MaterialMtlTextureOptions.texres:
                                 if (arguments.Count - i < 3) return false;
                                 if (!IsFloat(arguments[i + 1])) return false;
-                                i += 2;
+                                i += 1;
                                 break;
                             default:
                                 return false;
@@ -430,31 +430,31 @@ namespace Torribex.DataLibrary.ObjModel {
                             case MaterialMtlTextureOptions.clamp:
                                 if (arguments.Count - i < 3) return false;
                                 if (arguments[i + 1] != "on" && arguments[i + 1] != "off") return false;
-                                i += 2;
+                                i += 1;
                                 break;
                             // The channel letter is matched exactly, so an uppercase letter such
                             // as "R" is rejected.
                             case MaterialMtlTextureOptions.imfchan:
                                 if (arguments.Count - i < 3) return false;
                                 if (Array.IndexOf(Channels, arguments[i + 1]) == -1) return false;
-                                i += 2;
+                                i += 1;
                                 break;
                             case MaterialMtlTextureOptions.mm:
                                 if (arguments.Count - i < 4) return false;
                                 if (!AllFloats(arguments, i + 1, i + 3)) return false;
-                                i += 3;
+                                i += 2;
                                 break;
                             case MaterialMtlTextureOptions.o:
                             case MaterialMtlTextureOptions.s:
                             case MaterialMtlTextureOptions.t:
                                 if (arguments.Count - i < 5) return false;
                                 if (!AllFloats(arguments, i + 1, i + 4)) return false;
-                                i += 4;
+                                i += 3;
                                 break;
                             case MaterialMtlTextureOptions.texres:
                                 if (arguments.Count - i < 3) return false;
                                 if (!IsFloat(arguments[i + 1])) return false;
-                                i += 2;
+                                i += 1;
                                 break;
                             default:
                                 return false;
@@ -530,24 +530,24 @@ namespace Torribex.DataLibrary.ObjModel {
                             case MaterialMtlTextureOptions.clamp:
                                 if (arguments.Count - i < 3) return false;
                                 if (arguments[i + 1] != "on" && arguments[i + 1] != "off") return false;
-                                i += 2;
+                                i += 1;
                                 break;
                             case MaterialMtlTextureOptions.imfchan:
                                 if (arguments.Count - i < 3) return false;
                                 if (Array.IndexOf(Channels, arguments[i + 1]) == -1) return false;
-                                i += 2;
+                                i += 1;
                                 break;
                             case MaterialMtlTextureOptions.mm:
                                 if (arguments.Count - i < 4) return false;
                                 if (!AllFloats(arguments, i + 1, i + 3)) return false;
-                                i += 3;
+                                i += 2;
                                 break;
                             case MaterialMtlTextureOptions.o:
                             case MaterialMtlTextureOptions.s:
                             case MaterialMtlTextureOptions.t:
                                 if (arguments.Count - i < 5) return false;
                                 if (!AllFloats(arguments, i + 1, i + 4)) return false;
-                                i += 4;
+                                i += 3;
                                 break;
                             // -bm is accepted only for bump. Like -texres, it takes a single float
                             // value.
@@ -555,7 +555,7 @@ namespace Torribex.DataLibrary.ObjModel {
                             case MaterialMtlTextureOptions.texres:
                                 if (arguments.Count - i < 3) return false;
                                 if (!IsFloat(arguments[i + 1])) return false;
-                                i += 2;
+                                i += 1;
                                 break;
                             default:
                                 return false;
@@ -623,24 +623,24 @@ namespace Torribex.DataLibrary.ObjModel {
                             case MaterialMtlTextureOptions.clamp:
                                 if (arguments.Count - i < 3) return false;
                                 if (arguments[i + 1] != "on" && arguments[i + 1] != "off") return false;
-                                i += 2;
+                                i += 1;
                                 break;
                             case MaterialMtlTextureOptions.mm:
                                 if (arguments.Count - i < 4) return false;
                                 if (!AllFloats(arguments, i + 1, i + 3)) return false;
-                                i += 3;
+                                i += 2;
                                 break;
                             case MaterialMtlTextureOptions.o:
                             case MaterialMtlTextureOptions.s:
                             case MaterialMtlTextureOptions.t:
                                 if (arguments.Count - i < 5) return false;
                                 if (!AllFloats(arguments, i + 1, i + 4)) return false;
-                                i += 4;
+                                i += 3;
                                 break;
                             case MaterialMtlTextureOptions.texres:
                                 if (arguments.Count - i < 3) return false;
                                 if (!IsFloat(arguments[i + 1])) return false;
-                                i += 2;
+                                i += 1;
                                 break;
                             default:
                                 return false;
