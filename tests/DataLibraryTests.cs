@@ -78,11 +78,12 @@ namespace Torribex.Libraries.Tests
 		[InlineData("cstype rat bspline", "Bspline")]
 		[InlineData("cstype RAT Cardinal", "Cardinal")]
 		[InlineData("cstype taylor", "Taylor")]
+		[InlineData("cstype foo", "")]
 		public void ModelCstype(string line, string type)
 		{
 			ModelObjCaps caps = new ModelObjCaps(new ModelObj(line));
 			Assert.True(caps.RequiresCstype && caps.RequiresVertexData && caps.RequiresFreeFormGeometry);
-			Assert.Equal(new[] { "RequiresCstype" + type }, typeof(ModelObjCaps).GetProperties().Where(p => p.Name.Length > 14 && p.Name.StartsWith("RequiresCstype") && (bool)p.GetValue(caps)).Select(p => p.Name));
+			Assert.Equal(type == "" ? new string[0] : new[] { "RequiresCstype" + type }, typeof(ModelObjCaps).GetProperties().Where(p => p.Name.Length > 14 && p.Name.StartsWith("RequiresCstype") && (bool)p.GetValue(caps)).Select(p => p.Name));
 		}
 
 		[Fact]

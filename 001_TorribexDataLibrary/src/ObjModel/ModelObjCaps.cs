@@ -178,10 +178,10 @@ namespace Torribex.DataLibrary.ObjModel
 							cstype = cstype.Substring(3).Trim();
 						}
 						// The lookup is case sensitive and maps the index found to an enum value
-						// by halving it and adding one, so CsTypes is read as pairs of entries per
+						// by adding two and halving it, so CsTypes is read as pairs of entries per
 						// type; a name not found gives index -1, which maps to zero and matches
 						// none of the cases below.
-						switch ((ModeObjCstype)((Array.IndexOf(ModeObjCommand.CsTypes, cstype) / 2) + 1))
+						switch ((ModeObjCstype)((Array.IndexOf(ModeObjCommand.CsTypes, cstype) + 2) / 2))
 						{
 							case ModeObjCstype.bezier:
 								this.RequiresCstypeBezier = true;
