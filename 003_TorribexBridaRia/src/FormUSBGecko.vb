@@ -200,7 +200,7 @@ Public Class FormUSBGecko
             Next
 
             FilesListBox.Enabled = FilesListBox.Items.Count > 0
-            ExtractAllButton.Enabled = FilesListBox.Enabled
+            ExtractAllButton.Enabled = FilesListBox.Items.Count > 0
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try

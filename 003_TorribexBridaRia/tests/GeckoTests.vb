@@ -29,6 +29,7 @@ Public Class GeckoTests
         form.ReloadButton.PerformClick()
         Dim length = SZS.SaveFile(Items(1), False).Length.ToString("X8")
         Assert.Equal({"0x90100000 [brres Length: 0x00000010]", "0x9107B1A0 [SZS Length: 0x" & length & "]"}, form.FilesListBox.Items.Cast(Of String))
+        Assert.True(form.ExtractAllButton.Enabled)
     End Sub
 
     <Theory, InlineData(False), InlineData(True)>
