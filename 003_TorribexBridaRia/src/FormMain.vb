@@ -57,8 +57,7 @@ Public Class FormMain
         ElseIf curFileInfo Is Nothing Then
             Return SaveAs()
         Else
-            Dim yaz0 As Boolean = curFileData.Length >= 4 AndAlso System.Text.Encoding.ASCII.GetString(curFileData, 0, 4) = "Yaz0"
-            IO.File.WriteAllBytes(curFileInfo.FullName, SZS.SaveFile(data, yaz0))
+            IO.File.WriteAllBytes(curFileInfo.FullName, SZS.SaveFile(data, SZS.IsYaz0(curFileData)))
         End If
         fileHasChanged = False
         Return True

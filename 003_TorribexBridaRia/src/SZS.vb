@@ -76,6 +76,11 @@ Public Module SZS
         Return out.ToArray()
     End Function
 
+    ''' <summary>True when data starts with "Yaz0".</summary>
+    Public Function IsYaz0(ByVal data As Byte()) As Boolean
+        Return data.Length >= 4 AndAlso data(0) = &H59 And data(1) = &H61 And data(2) = &H7A And data(3) = &H30
+    End Function
+
     Private Function Hash(ByVal b As Byte(), ByVal p As Integer) As Integer
         Return ((CInt(b(p)) << 8) Xor (CInt(b(p + 1)) << 4) Xor b(p + 2)) And &HFFFF
     End Function
@@ -85,7 +90,7 @@ Public Module SZS
     ''' its path in the archive and typed by its extension.
     ''' </summary>
     Public Function LoadFile(ByVal data As Byte(), ByVal fileInfo As IO.FileInfo, ByVal form As FormMain) As List(Of SZSData)
-        If data(0) = &H59 And data(1) = &H61 And data(2) = &H7A And data(3) = &H30 Then data = decodeAll(data, data.Length)
+        If IsYaz0(data) Then data = decodeAll(data, data.Length)
         Dim root As Integer = CInt(BigUInt32(data, 4))
         Dim count As Integer = CInt(BigUInt32(data, root + 8))
         Dim strings As Integer = root + count * 12
@@ -120,15 +125,14 @@ Public Module SZS
 
     ''' <summary>Writes the items back into a U8 archive, Yaz0-encoded when yaz0 is set.</summary>
     Public Function SaveFile(ByVal items As List(Of SZSData), ByVal yaz0 As Boolean) As Byte()
-        Dim nodes As New List(Of Object())
-        Dim names As New IO.MemoryStream
-        nodes.Add(New Object() {1, "", 0, 0, Nothing})
+        Dim nodes As New List(Of U8Node) From {New U8Node With {.isDir = True, .name = ""}}
         AddDir(items, "", 0, nodes)
-        nodes(0)(3) = nodes.Count
+        nodes(0).size = nodes.Count
+        Dim names As New IO.MemoryStream
         Dim strings As New List(Of Integer)
-        For Each node As Object() In nodes
+        For Each node As U8Node In nodes
             strings.Add(CInt(names.Length))
-            Dim s As Byte() = Text.Encoding.ASCII.GetBytes(CStr(node(1)) & ChrW(0))
+            Dim s As Byte() = Text.Encoding.ASCII.GetBytes(node.name & ChrW(0))
             names.Write(s, 0, s.Length)
         Next
         Dim headerSize As Integer = nodes.Count * 12 + CInt(names.Length)
@@ -139,30 +143,41 @@ Public Module SZS
             out.Write(BigGetByte(CUInt(v)), 0, 4)
         Next
         For i As Integer = 0 To nodes.Count - 1
-            Dim node As Object() = nodes(i)
-            If node(0) = 0 Then
-                node(2) = pos
-                node(3) = CType(node(4), Byte()).Length
-                pos = (pos + node(3) + &H1F) And Not &H1F
+            Dim node As U8Node = nodes(i)
+            If Not node.isDir Then
+                node.offset = pos
+                node.size = node.bytes.Length
+                pos = (pos + node.size + &H1F) And Not &H1F
             End If
-            out.Write(BigGetByte(CUInt((node(0) << 24) Or strings(i))), 0, 4)
-            out.Write(BigGetByte(CUInt(node(2))), 0, 4)
-            out.Write(BigGetByte(CUInt(node(3))), 0, 4)
+            out.Write(BigGetByte(CUInt(If(node.isDir, 1 << 24, 0) Or strings(i))), 0, 4)
+            out.Write(BigGetByte(CUInt(node.offset)), 0, 4)
+            out.Write(BigGetByte(CUInt(node.size)), 0, 4)
         Next
         names.WriteTo(out)
-        For Each node As Object() In nodes
-            If node(0) = 0 Then
-                out.SetLength(node(2))
-                out.Position = node(2)
-                out.Write(node(4), 0, node(3))
+        For Each node As U8Node In nodes
+            If Not node.isDir Then
+                out.SetLength(node.offset)
+                out.Position = node.offset
+                out.Write(node.bytes, 0, node.size)
             End If
         Next
         If yaz0 Then Return Encode(out.ToArray())
         Return out.ToArray()
     End Function
 
-    ''' <summary>Adds the nodes under dir (type, name, offset or parent, size or end, bytes).</summary>
-    Private Sub AddDir(ByVal items As List(Of SZSData), ByVal dir As String, ByVal parent As Integer, ByVal nodes As List(Of Object()))
+    ''' <summary>
+    ''' A U8 node: a file (offset, size, bytes) or a directory (offset its parent, size the index
+    ''' past its last node).
+    ''' </summary>
+    Private Class U8Node
+        Public isDir As Boolean
+        Public name As String
+        Public offset, size As Integer
+        Public bytes As Byte()
+    End Class
+
+    ''' <summary>Adds the nodes under dir.</summary>
+    Private Sub AddDir(ByVal items As List(Of SZSData), ByVal dir As String, ByVal parent As Integer, ByVal nodes As List(Of U8Node))
         Dim prefix As String = If(dir = "", "", dir & "/")
         Dim done As New List(Of String)
         For Each item As SZSData In items
@@ -171,13 +186,12 @@ Public Module SZS
             If done.Contains(name) Then Continue For
             done.Add(name)
             If prefix & name = item.name Then
-                nodes.Add(New Object() {0, name, 0, 0, item.fullData})
+                nodes.Add(New U8Node With {.name = name, .bytes = item.fullData})
             Else
-                Dim index As Integer = nodes.Count
-                Dim node As Object() = {1, name, parent, 0, Nothing}
+                Dim node As New U8Node With {.isDir = True, .name = name, .offset = parent}
                 nodes.Add(node)
-                AddDir(items, prefix & name, index, nodes)
-                node(3) = nodes.Count
+                AddDir(items, prefix & name, nodes.Count - 1, nodes)
+                node.size = nodes.Count
             End If
         Next
     End Sub

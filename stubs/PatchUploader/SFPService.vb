@@ -36,8 +36,12 @@ Namespace PatchUploader
 
         ''' <summary>The chunk-th 0x1000 bytes of an update file, shorter at its end.</summary>
         Public Function GetFile(ByVal name As String, ByVal chunk As Integer) As Byte()
-            Dim b As Byte() = File.ReadAllBytes(Path.Combine(Store("update"), name))
-            Return b.Skip(chunk * &H1000).Take(&H1000).ToArray
+            Using s As New FileStream(Path.Combine(Store("update"), name), FileMode.Open, FileAccess.Read)
+                Dim b(CInt(Math.Max(0, Math.Min(&H1000, s.Length - chunk * &H1000L))) - 1) As Byte
+                s.Position = Math.Min(s.Length, chunk * &H1000L)
+                s.Read(b, 0, b.Length)
+                Return b
+            End Using
         End Function
 
         Public Sub ReportError(ByVal bytes As Byte())
