@@ -5,6 +5,9 @@ Public Class FormTerrainAnalysis
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
+        ' Under Mono the Type cell's first edit would create the form's binding context, which
+        ' rebinds the grid and ends that edit empty; the grid gets it now.
+        TerrainDataGridView.BindingContext = BindingContext
         For Each lTyp As String In SZSXml.kcltypes.Values
             TypeColumn.Items.Add(lTyp)
         Next

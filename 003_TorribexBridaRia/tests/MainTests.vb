@@ -42,7 +42,16 @@ Public Class MainTests
         Dim kcl As SZSData = CType(CType(node.Tag, SZSData).Clone, SZSData)
         Dim dlg As New FormTerrainAnalysis(kcl)
         Assert.Equal(New UShort() {&H1, &H23}, dlg.Values)
-        FormMain.WriteTerrain(kcl, New List(Of UShort) From {&H1, &H5})
+        dlg.Show()
+        Dim grid As DataGridView = dlg.TerrainDataGridView
+        grid.CurrentCell = grid.Rows(1).Cells(0)
+        grid.BeginEdit(False)
+        CType(grid.EditingControl, ComboBox).SelectedItem = "Boost Ramp"
+        grid.EndEdit()
+        Application.DoEvents()
+        Assert.Equal(New UShort() {&H1, &H27}, dlg.Values)
+        Assert.Equal("1 flip", grid.Rows(1).Cells(1).Value)
+        FormMain.WriteTerrain(kcl, dlg.Values)
         form.ReplaceItem(node, kcl)
         Assert.True(form.fileHasChanged)
         Assert.True(form.SaveCurrent())
@@ -51,7 +60,7 @@ Public Class MainTests
         again.OpenFile(file)
         Assert.Equal(2, again.data.Count)
         Assert.Equal(New Byte() {1, 2, 3}, again.data(1).data)
-        Assert.Equal(&H5US, BitEndian.BigUInt16(again.data(0).fullData, &H48 + 14))
+        Assert.Equal(&H27US, BitEndian.BigUInt16(again.data(0).fullData, &H48 + 14))
     End Sub
 
 End Class
