@@ -113,9 +113,10 @@ Public Class TexEdit
     End Sub
 
     Private Sub TexEdit_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' This prompt appears only when closing by Cancel after an edit. Yes keeps the edits, No
-        ' discards them, and any other answer keeps the form open.
-        If Me.DialogResult = System.Windows.Forms.DialogResult.Cancel And change Then
+        ' This prompt appears when closing other than by OK after an edit (under Mono the close
+        ' box leaves DialogResult None here). Yes keeps the edits, No discards them, and any other
+        ' answer keeps the form open.
+        If Me.DialogResult <> System.Windows.Forms.DialogResult.OK And change Then
             Select Case MsgBox(Localization.GetString("FileChanged"), MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Critical + MsgBoxStyle.Question, "Texture editor")
                 Case MsgBoxResult.Yes
                     Me.DialogResult = System.Windows.Forms.DialogResult.OK
