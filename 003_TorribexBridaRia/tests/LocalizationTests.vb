@@ -13,6 +13,7 @@ Public Class LocalizationTests
         Try
             Thread.CurrentThread.CurrentUICulture = New CultureInfo(culture)
             Assert.Equal(expected, Localization.GetString("ZoomLevel"))
+            Assert.NotEmpty(Localization.GetString("usbGeckoDLLNo"))
         Finally
             Thread.CurrentThread.CurrentUICulture = old
         End Try
