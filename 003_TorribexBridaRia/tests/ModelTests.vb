@@ -70,13 +70,16 @@ Public Class ModelTests
             form.Show()
             Dim t As New Timer With {.Interval = 100}
             AddHandler t.Tick, Sub()
+                                   ' Ticks until the dialog is open: on a busy machine it may not be at the first tick.
+                                   Dim d As Form = Application.OpenForms.OfType(Of Form).LastOrDefault(Function(f) f.GetType.Name = "DialogForm")
+                                   If d Is Nothing Then Return
                                    t.Stop()
-                                   Dim d As Form = Application.OpenForms.OfType(Of Form).Last(Function(f) f.GetType.Name = "DialogForm")
                                    d.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = file
                                    d.AcceptButton.PerformClick()
                                End Sub
             t.Start()
             form.AddButton.PerformClick()
+            t.Stop()
             Assert.Equal(0, form.IndexSpace)
             Assert.Equal(vertexSpace - 72, form.VertexSpace)
             Assert.Equal("3x2, 6 points", form.LayersListBox.Items(0))
