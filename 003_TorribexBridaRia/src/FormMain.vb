@@ -90,6 +90,7 @@ Public Class FormMain
         isRam = False
         fileHasChanged = False
         ImportNetsafePatchToolStripMenuItem.Enabled = False
+        ModelGeneratorToolStripMenuItem.Enabled = False
         Text = My.Application.Info.Title
         Return True
     End Function

@@ -26,10 +26,15 @@ Public Class MainTests
         Assert.Equal({"./course.kcl", "./readme.txt"}, form.TreeView1.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
         Assert.Same(form.data(0), form.TreeView1.Nodes(0).Tag)
         Assert.True(form.ImportNetsafePatchToolStripMenuItem.Enabled)
+        form.Show()
+        form.TreeView1.Nodes.Add("mdl").Tag = New Mdl0
+        form.TreeView1.SelectedNode = form.TreeView1.Nodes(2)
+        Assert.True(form.ModelGeneratorToolStripMenuItem.Enabled)
         Assert.True(form.CloseCurrent())
         Assert.Empty(form.TreeView1.Nodes)
         Assert.Empty(form.data)
         Assert.False(form.ImportNetsafePatchToolStripMenuItem.Enabled)
+        Assert.False(form.ModelGeneratorToolStripMenuItem.Enabled)
     End Sub
 
     <Fact>
