@@ -200,6 +200,8 @@ Public Class FormMain
     End Sub
 
     Private Sub ServerPatchesToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ServerPatchesToolStripMenuItem.Click
+        ' Delete shows only for the stored user's patches, so the user is asked for first.
+        LogOn()
         Dim dlg As New FormServerSFPBrowserDialog
         dlg.ShowDialog(Me)
     End Sub

@@ -37,16 +37,47 @@ Public Class PatchTests
         Assert.True(main.fileHasChanged)
     End Sub
 
+    ''' <summary>
+    ''' Opens the browser from the Tools menu with no user stored, answering the user name and password
+    ''' boxes and then the browser from a timer: Delete shows for "bob (1)" only, and removes it.
+    ''' </summary>
     <Fact>
     Public Sub DeleteAfterLogOnRemovesThePatch()
         Dim settings = Global.Torribex.BridaRia.My.Settings, user As String = settings.Username, password As String = settings.Password
         Try
-            settings.Username = "bob" : settings.Password = "pw"
-            Dim dlg As New FormServerSFPBrowserDialog
-            dlg.Show()
-            dlg.EntryBindingSource.Position = 0
-            dlg.DeleteToolStripMenuItem.PerformClick()
-            Assert.Equal({"Second|ann|1|one"}, Rows(dlg))
+            settings.Username = "" : settings.Password = ""
+            Dim answers As New Queue(Of String)({"bob", "pw"}), shown As New List(Of Boolean), left As IEnumerable(Of String) = Nothing
+            Dim t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   Dim box As Form = Application.OpenForms.OfType(Of Form).FirstOrDefault(Function(f) f.GetType Is GetType(Form))
+                                   Dim dlg As FormServerSFPBrowserDialog = Application.OpenForms.OfType(Of FormServerSFPBrowserDialog).FirstOrDefault()
+                                   If box IsNot Nothing Then
+                                       box.Controls.OfType(Of TextBox).First.Text = If(answers.Count > 0, answers.Dequeue(), "")
+                                       box.AcceptButton.PerformClick()
+                                   ElseIf dlg IsNot Nothing AndAlso left Is Nothing AndAlso dlg.EntryBindingSource.Count = 2 Then
+                                       left = {}
+                                       For i As Integer = 0 To 1
+                                           dlg.EntryBindingSource.Position = i
+                                           dlg.ContextMenuStrip1.Show(dlg.DataGridView1, Point.Empty)
+                                           shown.Add(dlg.DeleteToolStripMenuItem.Available)
+                                           dlg.ContextMenuStrip1.Close()
+                                       Next
+                                       dlg.EntryBindingSource.Position = 0
+                                       ' Begun after this tick, so that the timer can answer what Delete asks.
+                                       dlg.BeginInvoke(Sub()
+                                                           dlg.DeleteToolStripMenuItem.PerformClick()
+                                                           left = Rows(dlg).ToList()
+                                                           dlg.Close()
+                                                       End Sub)
+                                   End If
+                               End Sub
+            t.Start()
+            Dim main As New FormMain
+            main.ServerPatchesToolStripMenuItem.PerformClick()
+            t.Stop()
+            Assert.Equal("bob", settings.Username)
+            Assert.Equal({True, False}, shown)
+            Assert.Equal({"Second|ann|1|one"}, left)
             Assert.False(IO.File.Exists(IO.Path.Combine(store, "patches", "a.sfp")))
         Finally
             settings.Username = user : settings.Password = password : settings.Save()
