@@ -47,8 +47,11 @@ Public Class PatchTests
         Try
             settings.Username = "" : settings.Password = ""
             Dim answers As New Queue(Of String)({"bob", "pw"}), shown As New List(Of Boolean), left As IEnumerable(Of String) = Nothing
-            Dim t As New Timer With {.Interval = 100}
+            Dim t As New Timer With {.Interval = 100}, ticks As Integer = 0
             AddHandler t.Tick, Sub()
+                                   ' After 30 seconds the open dialogs are closed, so that a failure cannot wait without end.
+                                   ticks += 1
+                                   If ticks > 300 Then Application.OpenForms.OfType(Of Form).Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.Close())
                                    Dim box As Form = Application.OpenForms.OfType(Of Form).FirstOrDefault(Function(f) f.GetType Is GetType(Form))
                                    Dim dlg As FormServerSFPBrowserDialog = Application.OpenForms.OfType(Of FormServerSFPBrowserDialog).FirstOrDefault()
                                    If box IsNot Nothing Then
