@@ -35,7 +35,7 @@ namespace Torribex.Libraries.Tests
 		[InlineData("newmtl a\nnewmtl a", false)]
 		[InlineData("Kd 1 0 0\nnewmtl a", false)]
 		[InlineData("map_aat on\nnewmtl a", true)]
-		[InlineData("map_aat off\nnewmtl a", false)]
+		[InlineData("map_aat off\nnewmtl a", true)]
 		public void ValidateRules(string text, bool valid)
 		{
 			Assert.Equal(valid, new MaterialMtl(text).Validate());
@@ -51,10 +51,13 @@ namespace Torribex.Libraries.Tests
 		[InlineData("map_Ks -o 1 2 3 a.png", true)]
 		[InlineData("map_d -imfchan r a.png", true)]
 		[InlineData("map_d -imfchan R a.png", false)]
+		[InlineData("map_d -imfchan r -clamp on a.png", true)]
 		[InlineData("bump -bm 0.5 a.png", true)]
+		[InlineData("bump -bm 0.5 -clamp on a.png", true)]
 		[InlineData("map_Kd -bm 0.5 a.png", false)]
 		[InlineData("refl -type sphere -cc on a.png", true)]
 		[InlineData("refl -type cylinder a.png", false)]
+		[InlineData("refl -type sphere -clamp on -mm 0 1 a.png", true)]
 		[InlineData("map_Kd -x 1 a.png", false)]
 		public void TextureOptions(string line, bool valid)
 		{

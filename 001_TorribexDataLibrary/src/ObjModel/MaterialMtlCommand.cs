@@ -161,22 +161,20 @@ namespace Torribex.DataLibrary.ObjModel {
             this.ArgumentString = ArgumentString;
         }
         /// <summary>
-        /// The line is split at the first space only. Name is lowercased and everything after that
-        /// space becomes ArgumentString. For example, "Kd 1 0 0" gives "kd" and "1 0 0". A line
-        /// with no space gives the whole line as Name and "" as ArgumentString. An empty or
-        /// comment-only line gives "" for both.
+        /// The line is split at the first space or tab. Name is lowercased and everything after
+        /// that character becomes ArgumentString. For example, "Kd 1 0 0" gives "kd" and "1 0 0". A
+        /// line with no space or tab gives the whole line as Name and "" as ArgumentString. An empty
+        /// or comment-only line gives "" for both.
         /// </summary>
         internal static void FromLine(String line, out String Name, out String ArgumentString) {
             line = CleanLine(line);
-            // After trimming, a tab between keyword and arguments is not a split point, so the tab
-            // and the arguments stay part of Name.
-            int split = line.IndexOf(' ');
+            int split = line.IndexOfAny(WhiteSpace);
             if (split == -1) {
                 split = line.Length;
             }
             Name = line.Substring(0, split).ToLower();
             // When the line ends at the split point, there are no arguments. Otherwise the
-            // character at split is the space and is skipped by the + 1.
+            // character at split is the space or tab and is skipped by the + 1.
             if (line.Length > split) {
                 ArgumentString = line.Substring(split + 1, line.Length - split - 1);
             } else {
@@ -185,7 +183,7 @@ namespace Torribex.DataLibrary.ObjModel {
         }
         private static String CleanLine(String line) {
             for (int i = 0; i < NewLine.Length; i++) {
-                line.Replace(NewLine[i], "");
+                line = line.Replace(NewLine[i], "");
             }
             // Everything from the first '#' onward is a comment. A line that starts with '#'
             // leaves an empty string.
@@ -468,7 +466,7 @@ namespace Torribex.DataLibrary.ObjModel {
                      * mode : m
                      */
                     if (arguments.Count != 1) return false;
-                    return arguments[0] == "on";
+                    return arguments[0] == "on" || arguments[0] == "off";
                 case MaterialMtlInstruction.bump:
                     /*
                      * usage: bump [options] file
