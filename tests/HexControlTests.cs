@@ -20,6 +20,7 @@ namespace Torribex.Libraries.Tests
 		[Theory]
 		[InlineData(new[] { 1, 2, 4 }, 4, 18, 16)]
 		[InlineData(new[] { 4, 6 }, 12, 30, 24)]
+		[InlineData(new[] { 1, 2, 4 }, 4, 2, 4)]
 		public void LineSizeRules(int[] chunkSizes, int minimum, int lineSize, int rounded)
 		{
 			using (HexControl hex = new HexControl())
@@ -29,6 +30,17 @@ namespace Torribex.Libraries.Tests
 				Assert.Equal(4 * minimum, hex.LineSize);
 				hex.LineSize = lineSize;
 				Assert.Equal(rounded, hex.LineSize);
+			}
+		}
+
+		[Fact]
+		public void NullDataClearsTheView()
+		{
+			using (HexControl hex = new HexControl())
+			{
+				hex.Data = null;
+				hex.LineSize = 32;
+				Assert.Equal(32, hex.LineSize);
 			}
 		}
 	}

@@ -145,9 +145,10 @@ namespace Torribex.BridaRia.CsLibrary.Controls.HexEditor
 
                 for (int i = 0; i < this.viewers.Length; i++)
                 {
-                    // Each chunk size is combined with the largest one, so a line holds a whole
-                    // number of chunks for every viewer, e.g. sizes 4 and 6 give 12.
-                    other = LowestCommonMultiple(minChunk, this.viewers[i].ChunkSize);
+                    // Each chunk size is combined with the multiple found so far, so a line holds a
+                    // whole number of chunks for every viewer, e.g. sizes 4 and 6 give 12 and sizes
+                    // 2, 3 and 5 give 30.
+                    other = LowestCommonMultiple(min, this.viewers[i].ChunkSize);
 
                     if (other > min)
                         min = other;
@@ -171,8 +172,8 @@ namespace Torribex.BridaRia.CsLibrary.Controls.HexEditor
             set
             {
                 // Integer division rounds down, e.g. 18 with a minimum of 4 stores 4 and LineSize
-                // reads back 16; any value below the minimum gives 0.
-                lineSize = value / MinimumLineSize;
+                // reads back 16; any value below the minimum stores 1, one minimum line.
+                lineSize = Math.Max(1, value / MinimumLineSize);
                 OnLineSizeChanged();
             }
         }
@@ -209,8 +210,7 @@ namespace Torribex.BridaRia.CsLibrary.Controls.HexEditor
             set
             {
                 data = value;
-                // A null value makes the scroll bar update here throw, because it reads
-                // data.Length.
+                // A null value clears the view: no lines are drawn and the scroll range is 0.
                 OnDataChanged();
             }
         }
@@ -322,7 +322,7 @@ namespace Torribex.BridaRia.CsLibrary.Controls.HexEditor
             this.verticalScrollBar.Minimum = 0;
             // The maximum is a line index, e.g. 40 bytes at 16 per line gives 2, the line that
             // starts at offset 32.
-            this.verticalScrollBar.Maximum = data.Length / LineSize;
+            this.verticalScrollBar.Maximum = data == null ? 0 : data.Length / LineSize;
         }
         #endregion
 
@@ -346,7 +346,7 @@ namespace Torribex.BridaRia.CsLibrary.Controls.HexEditor
             HexViewer currentViewer = Viewers[viewer];
             long lineOffset = offset - Line0;
 
-            int xPosition = GetViewerPosition(viewer) + verticalScrollBar.Width;
+            int xPosition = GetViewerPosition(viewer);
             // The column is the chunk's index within its line, taken from the absolute offset, so
             // Line0 must be a multiple of LineSize.
             xPosition += (int)(offset / currentViewer.ChunkSize % currentViewer.ChunksPerLine) * currentViewer.ChunkWidth;
@@ -359,8 +359,7 @@ namespace Torribex.BridaRia.CsLibrary.Controls.HexEditor
         }
         private int GetViewerPosition(int viewer)
         {
-            // The scroll bar width is added both here and again in GetPosition, so each viewer's X
-            // includes it twice.
+            // The scroll bar is docked on the left, so each viewer's X starts past its width.
             int result = LineNumberWidth + ViewerGap + verticalScrollBar.Width;
 
             for (int i = 0; i < viewer; i++)
@@ -387,11 +386,16 @@ namespace Torribex.BridaRia.CsLibrary.Controls.HexEditor
             Graphics graphics = buffer.Graphics;
             graphics.Clear(BackColor);
 
-            RenderLineNumbers(graphics);
-            for (int i = 0; i < this.viewers.Length; i++)
-                RenderViewer(graphics, i);
+            if (data != null)
+            {
+                RenderLineNumbers(graphics);
+                for (int i = 0; i < this.viewers.Length; i++)
+                    RenderViewer(graphics, i);
+            }
             
             buffer.Render();
+            buffer.Dispose();
+            screen.Dispose();
         }
 
         private void RenderLineNumbers(Graphics graphics)
@@ -403,6 +407,8 @@ namespace Torribex.BridaRia.CsLibrary.Controls.HexEditor
             Font font = new Font("Courier New", 10);
 
             long i = Line0;
+            // The rows are placed through viewer 0, whose line must follow LineSize already.
+            viewers[0].ChunksPerLine = LineSize / viewers[0].ChunkSize;
 
             Rectangle bounds;
             do
@@ -414,11 +420,13 @@ namespace Torribex.BridaRia.CsLibrary.Controls.HexEditor
                 // The counter has already advanced, so the line's own start offset is i -
                 // LineSize. The digit count matches the 10-pixel-per-digit width.
                 graphics.DrawString((i - LineSize).ToString("X" + (LineNumberWidth / 10).ToString()), font,
-                    new SolidBrush(SystemColors.ActiveCaption), bounds);
+                    SystemBrushes.ActiveCaption, bounds, format);
 
-                graphics.DrawLine(new Pen(SystemColors.ActiveCaption), bounds.Right, bounds.Top, bounds.Right, bounds.Bottom);
+                graphics.DrawLine(SystemPens.ActiveCaption, bounds.Right, bounds.Top, bounds.Right, bounds.Bottom);
             }
             while (bounds.Top < Height & i < Data.LongLength);
+            font.Dispose();
+            format.Dispose();
         }
         private void RenderViewer(Graphics graphics, int viewer)
         {

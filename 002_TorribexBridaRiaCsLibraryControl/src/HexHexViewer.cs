@@ -63,7 +63,8 @@ namespace Torribex.BridaRia.CsLibrary.Controls.HexEditor
 
             // Only the first byte is read, so chunks must hold at least one byte; X2 always pads
             // to two digits.
-            graphics.DrawString(chunk[0].ToString("X2"), new Font("Courier New", 10), brush, position);
+            using (Font font = new Font("Courier New", 10))
+                graphics.DrawString(chunk[0].ToString("X2"), font, brush, position);
         }
         #endregion HexViewer Members
     }

@@ -47,7 +47,8 @@ namespace Torribex.BridaRia.CsLibrary.Controls.HexEditor
             }
             else
                 brush = SystemBrushes.WindowText;
-            graphics.DrawString(text.ToString(), new Font("Courier New", 10), brush, position);
+            using (Font font = new Font("Courier New", 10))
+                graphics.DrawString(text.ToString(), font, brush, position);
         }
 
         #endregion
