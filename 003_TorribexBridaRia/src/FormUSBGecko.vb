@@ -8,6 +8,7 @@ Public Class FormUSBGecko
         ' partial repaints line up with the rest.
         Dim lgBrush As New Drawing2D.LinearGradientBrush(New Point(0, Height), New Point(0, 0), Color.White, Color.FromArgb(192, 255, 192))
         e.Graphics.FillRectangle(lgBrush, e.ClipRectangle)
+        lgBrush.Dispose()
     End Sub
 
     Public Sub New(ByVal mainForm As FormMain)
@@ -131,6 +132,7 @@ Public Class FormUSBGecko
                 Form.LoadTree()
             Catch ex As Exception
                 MsgBox("Input file error" & vbCr & ex.Message, MsgBoxStyle.Critical)
+                USBGeckoWrapper.usbgecko.Unfreeze()
                 Me.Enabled = True
                 Exit Sub
             End Try
@@ -139,6 +141,8 @@ Public Class FormUSBGecko
             Me.Enabled = True
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical)
+            ' The game is resumed unless the device itself is what failed.
+            Try : USBGeckoWrapper.usbgecko.Unfreeze() : Catch : End Try
             Me.Enabled = True
         End Try
     End Sub
@@ -341,6 +345,7 @@ Public Class FormUSBGecko
                 Form.LoadTree()
             Catch ex As Exception
                 MsgBox("Input file error" & vbCr & ex.Message, MsgBoxStyle.Critical)
+                USBGeckoWrapper.usbgecko.Unfreeze()
                 Me.Enabled = True
                 Exit Sub
             End Try
@@ -348,6 +353,7 @@ Public Class FormUSBGecko
             USBGeckoWrapper.usbgecko.Unfreeze()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical)
+            Try : USBGeckoWrapper.usbgecko.Unfreeze() : Catch : End Try
         End Try
         Me.Enabled = True
     End Sub
