@@ -79,6 +79,9 @@ Public Class PatchTests
             main.ServerPatchesToolStripMenuItem.PerformClick()
             t.Stop()
             Assert.Equal("bob", settings.Username)
+            ' What LogOn asked for is already saved, the last answer too.
+            settings.Reload()
+            Assert.Equal({"bob", "pw"}, {settings.Username, settings.Password})
             Assert.Equal({True, False}, shown)
             Assert.Equal({"Second|ann|1|one"}, left)
             Assert.False(IO.File.Exists(IO.Path.Combine(store, "patches", "a.sfp")))
