@@ -30,15 +30,15 @@ Public Class Tex0
         Return bmp
     End Function
 
-    ''' <summary>Level n, each level half the width and height of the one before.</summary>
+    ''' <summary>Level n, each level half the width and height of the one before, but at least 1.</summary>
     Public Function ToBitmapLayer(ByVal n As Integer) As Bitmap
         Width = BigUInt16(header, &H1C)
         Height = BigUInt16(header, &H1E)
         Dim off As Integer = 0
         For i As Integer = 0 To n - 2
-            off += SZSImage.GetSize(Width >> i, Height >> i, GetFormat())
+            off += SZSImage.GetSize(Math.Max(Width >> i, 1), Math.Max(Height >> i, 1), GetFormat())
         Next
-        Return SZSImage.Decode(data, off, Width >> (n - 1), Height >> (n - 1), GetFormat())
+        Return SZSImage.Decode(data, off, Math.Max(Width >> (n - 1), 1), Math.Max(Height >> (n - 1), 1), GetFormat())
     End Function
 
     ''' <summary>Drops the decoded bitmap, so the next ToBitmap decodes data again.</summary>

@@ -86,7 +86,7 @@ Public Class TexEdit
     End Sub
 
     Public Sub Present()
-        ' Halving a zoom of 1 rounds back to 0 as an Integer, so it is raised to 1 here.
+        ' A zoom below 1 is raised to 1 here.
         If zoom < 1 Then
             zoom = 1
         End If
@@ -179,7 +179,7 @@ Public Class TexEdit
             If tpl.Height = 0 Or tpl.Width = 0 Then
                 tpl.ToBitmap()
             End If
-            zoom /= 2
+            zoom = Math.Max(zoom \ 2, 1)
 
             Dim w As Integer = tpl.Width * zoom - Panel1.Width
             If w < 0 Then
@@ -204,7 +204,7 @@ Public Class TexEdit
             If tex.Height = 0 Or tex.Width = 0 Then
                 tex.ToBitmap()
             End If
-            zoom /= 2
+            zoom = Math.Max(zoom \ 2, 1)
 
             Dim w As Integer = tex.Width * zoom - Panel1.Width
             If w < 0 Then
@@ -258,6 +258,7 @@ Public Class TexEdit
             If undoList.Count = 0 Then
                 UndoToolStripMenuItem.Enabled = False
             End If
+            render()
         End If
     End Sub
 
@@ -278,6 +279,7 @@ Public Class TexEdit
         If redoList.Count = 0 Then
             RedoToolStripMenuItem.Enabled = False
         End If
+        render()
     End Sub
 
     Private Sub ExportToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExportToolStripMenuItem1.Click
@@ -485,6 +487,7 @@ Public Class TexEdit
             If EncodeImage(b, tpl, tex, isTpl, allZooms, ComboBox1.SelectedIndex, AddressOf ProgressBar) = False Then
                 Exit Try
             End If
+            b.Dispose()
 
             loaded = True
             Dim last As Integer = ComboBox1.SelectedIndex
@@ -499,6 +502,9 @@ Public Class TexEdit
             Button3_Click(Nothing, Nothing)
 
         Catch ex As Exception
+            ' Rendering is turned back on, or the editor would never redraw after a failed
+            ' encode of all zoom levels.
+            loaded = True
             MsgBox("Importer error." & Chr(13) & ex.Message, vbCritical)
         End Try
 

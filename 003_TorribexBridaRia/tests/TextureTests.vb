@@ -109,6 +109,31 @@ Public Class TextureTests
     End Sub
 
     <Fact>
+    Public Sub ZoomOutAtOneKeepsTheImageScrollable()
+        Dim dlg As New TexEdit(MakeTPL(TextureFormat.RGBA8, 512, 512))
+        dlg.Show()
+        dlg.Button3.PerformClick()
+        Assert.Equal({512 - dlg.Panel1.Width, 512 - dlg.Panel1.Height}, {dlg.HScrollBar1.Maximum, dlg.VScrollBar1.Maximum})
+        dlg.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Imports into every level of a 16x8 texture of five levels: the encoder takes the last as 1x0 and refuses it. The
+    ''' error is shown and the editor renders again.
+    ''' </summary>
+    <Fact>
+    Public Sub FailedImportOfAllLevelsLeavesTheEditorRendering()
+        Dim file As String = IO.Path.GetTempFileName
+        Sample().Save(file, Imaging.ImageFormat.Png)
+        Dim dlg As New TexEdit(MakeTex0(TextureFormat.RGBA8, 16, 8, 5))
+        dlg.Show()
+        Assert.Equal(2, Dialogs.Answering(file, AddressOf dlg.ImportToolStripMenuItem1.PerformClick))
+        Assert.True(CBool(GetType(TexEdit).GetField("loaded", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dlg)))
+        dlg.Dispose()
+        IO.File.Delete(file)
+    End Sub
+
+    <Fact>
     Public Sub OtherFormatsAreRefused()
         Dim ex As Exception = Assert.Throws(Of NotSupportedException)(Function() MakeTex0(8, 8, 8, 1).ToBitmap())
         Assert.Equal(Localization.GetString("FormatUnsupported"), ex.Message)
