@@ -54,7 +54,13 @@ Public Class FormModelGenerator
             Exit Sub
         End If
 
-        Dim image As Bitmap = CType(Bitmap.FromFile(getImage.FileName), Bitmap)
+        Dim image As Bitmap
+        Try
+            image = CType(Bitmap.FromFile(getImage.FileName), Bitmap)
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+            Exit Sub
+        End Try
 
         ' Cleared for each build, or an earlier cancel would stop this one at the first progress
         ' report.
@@ -81,6 +87,7 @@ Public Class FormModelGenerator
         Dim print As New ModelGenerator.GeneratedModelLayer(image, AddressOf ProgressChange, tmpCull)
 
         If cancel Then
+            image.Dispose()
             Me.UpdateUI()
             Exit Sub
         End If
@@ -187,6 +194,13 @@ Public Class FormModelGenerator
     End Sub
 
     Private Sub RemoveButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RemoveButton.Click
+
+        ' The layer's space is given back as AddButton_Click counted it.
+        Dim layer As ModelGenerator.GeneratedModelLayer = model.Layers(LayersListBox.SelectedIndex)
+        For Each point As List(Of Integer) In layer.ExportIndicies
+            IndexSpace += 3 + (point.Count * tmpIndexSize)
+        Next
+        VertexSpace += layer.ExportPoints.Count * 12
 
         ' The model is updated first because removing the list item changes SelectedIndex.
         model.Layers.RemoveAt(LayersListBox.SelectedIndex)

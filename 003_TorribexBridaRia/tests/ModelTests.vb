@@ -55,8 +55,8 @@ Public Class ModelTests
     End Sub
 
     ''' <summary>
-    ''' Adds the 3x2 image through the Add button, answering Mono's managed file dialog from a timer. With the default
-    ''' Cull.None it costs 2 strips * (3 + 6 * 2) = 30 index bytes and 6 * 12 = 72 vertex bytes.
+    ''' Adds the 3x2 image through the Add button, then removes it. With the default Cull.None it costs
+    ''' 2 strips * (3 + 6 * 2) = 30 index bytes and 6 * 12 = 72 vertex bytes.
     ''' </summary>
     <Theory>
     <InlineData(72, True)>
@@ -64,28 +64,32 @@ Public Class ModelTests
     Public Sub AddingLayerLowersSpace(vertexSpace As Integer, ok As Boolean)
         Dim file As String = IO.Path.GetTempFileName
         Image3x2().Save(file, Imaging.ImageFormat.Png)
-        ' Mono's file dialog opens on the desktop folder and stops with a message where it is missing.
-        IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
         Using form As New FormModelGenerator With {.IndexSpace = 30, .VertexSpace = vertexSpace, .tmpIndexSize = 2}
             form.Show()
-            Dim t As New Timer With {.Interval = 100}
-            AddHandler t.Tick, Sub()
-                                   ' Ticks until the dialog is open: on a busy machine it may not be at the first tick.
-                                   Dim d As Form = Application.OpenForms.OfType(Of Form).LastOrDefault(Function(f) f.GetType.Name = "DialogForm")
-                                   If d Is Nothing Then Return
-                                   t.Stop()
-                                   d.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = file
-                                   d.AcceptButton.PerformClick()
-                               End Sub
-            t.Start()
-            form.AddButton.PerformClick()
-            t.Stop()
+            Dialogs.Answering(file, AddressOf form.AddButton.PerformClick)
             Assert.Equal(0, form.IndexSpace)
             Assert.Equal(vertexSpace - 72, form.VertexSpace)
             Assert.Equal("3x2, 6 points", form.LayersListBox.Items(0))
             Assert.Equal(Localization.GetString("SFVertex") & " " & FormModelGenerator.FormatSize(vertexSpace - 72), form.VerticiesLabel.Text)
             Assert.Equal(ok, form.OK_Button.Enabled)
             Assert.False(form.AddButton.Enabled)
+            ' Removing the layer gives its space back.
+            form.LayersListBox.SelectedIndex = 0
+            form.RemoveButton.PerformClick()
+            Assert.Equal({30, vertexSpace}, {form.IndexSpace, form.VertexSpace})
+        End Using
+        IO.File.Delete(file)
+    End Sub
+
+    <Fact>
+    Public Sub AddingAFileThatIsNoImageShowsAnError()
+        Dim file As String = IO.Path.GetTempFileName
+        IO.File.WriteAllText(file, "no image")
+        Using form As New FormModelGenerator
+            form.Show()
+            Assert.Equal(1, Dialogs.Answering(file, AddressOf form.AddButton.PerformClick))
+            Assert.Empty(form.LayersListBox.Items)
+            Assert.True(form.AddButton.Enabled)
         End Using
         IO.File.Delete(file)
     End Sub
