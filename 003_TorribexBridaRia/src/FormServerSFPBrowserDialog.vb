@@ -6,6 +6,7 @@ Public Class FormServerSFPBrowserDialog
 
         Dim br As New System.Drawing.Drawing2D.LinearGradientBrush(New Point(0, Me.Height), New Point(0, 0), Color.White, Color.FromArgb(192, 255, 192))
         e.Graphics.FillRectangle(br, e.ClipRectangle)
+        br.Dispose()
 
     End Sub
 
@@ -23,6 +24,8 @@ Public Class FormServerSFPBrowserDialog
 
         Dim fl As New FormLoadingDialog
         fl.Show()
+        ' Disabled so that a refresh clicked during DoEvents cannot start a second load.
+        Me.Enabled = False
 
         excep = Nothing
         finished = False
@@ -38,6 +41,8 @@ Public Class FormServerSFPBrowserDialog
         Loop
 
         fl.Hide()
+        fl.Dispose()
+        Me.Enabled = True
 
         If Not excep Is Nothing Then
             ' The worker's exception is rethrown here on the UI thread so the caller's handler
@@ -77,6 +82,7 @@ Public Class FormServerSFPBrowserDialog
         Loop
 
         fl.Hide()
+        fl.Dispose()
         Me.Enabled = True
 
         If Not excep Is Nothing Then
