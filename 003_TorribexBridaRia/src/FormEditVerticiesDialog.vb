@@ -29,6 +29,7 @@ Public Class FormEditVerticiesDialog
         ' whole form height, so repainting only the clip area keeps the gradient seamless.
         gradientBrush = New LinearGradientBrush(New Point(0, Height), New Point(0, 0), Color.White, Color.FromArgb(192, 255, 192))
         e.Graphics.FillRectangle(gradientBrush, e.ClipRectangle)
+        gradientBrush.Dispose()
 
     End Sub
 

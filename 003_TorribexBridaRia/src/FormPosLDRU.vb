@@ -13,6 +13,7 @@ Partial Public Class FormPosLDRU
         ' repainting only the clip rectangle still lines up.
         Dim backgroundGradient As New LinearGradientBrush(New Point(0, Height), New Point(0, 0), Color.White, Color.FromArgb(192, 255, 192))
         e.Graphics.FillRectangle(backgroundGradient, e.ClipRectangle)
+        backgroundGradient.Dispose()
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OK_Button.Click

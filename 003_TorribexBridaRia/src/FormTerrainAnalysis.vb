@@ -79,6 +79,7 @@ Public Class FormTerrainAnalysis
         Dim myBrush As New System.Drawing.Drawing2D.LinearGradientBrush( _
         New Point(0, Height), New Point(0, 0), Color.White, Color.FromArgb(192, 255, 192))
         e.Graphics.FillRectangle(myBrush, e.ClipRectangle)
+        myBrush.Dispose()
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click

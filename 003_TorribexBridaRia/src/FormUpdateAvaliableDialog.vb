@@ -13,6 +13,7 @@ Public Class FormUpdateAvaliableDialog
             Color.FromArgb(192, 255, 192))
         ' The brush spans the whole form, so partial repaints still match.
         e.Graphics.FillRectangle(gradientbrush, e.ClipRectangle)
+        gradientbrush.Dispose()
 
     End Sub
 
