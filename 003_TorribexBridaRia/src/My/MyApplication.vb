@@ -73,7 +73,7 @@ Namespace My
                                         Loop While chunk.Length = &H1000
                                         chunk = ms.ToArray
                                         'Check for Yaz0
-                                        If chunk.Length >= 4 AndAlso (chunk(0) = &H59 And chunk(1) = &H61 And chunk(2) = &H7A And chunk(3) = &H30) Then
+                                        If SZS.IsYaz0(chunk) Then
                                             'decode yaz0
                                             chunk = SZS.decodeAll(chunk, chunk.Length)
                                             'de-uglify
