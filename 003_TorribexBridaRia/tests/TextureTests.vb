@@ -89,22 +89,12 @@ Public Class TextureTests
     ''' <summary>Closes the editor after an edit as its close box does, answering Yes to the prompt from a timer.</summary>
     <Fact>
     Public Sub ClosingAfterAnEditAsksAndYesKeepsIt()
-        Dim dlg As New TexEdit(MakeTPL(TextureFormat.RGBA8, 8, 8)), asked As Boolean = False
+        Dim dlg As New TexEdit(MakeTPL(TextureFormat.RGBA8, 8, 8)), result As DialogResult
         AddHandler dlg.Shown, Sub()
                                   dlg.CaptureUndo()
                                   dlg.BeginInvoke(New MethodInvoker(AddressOf dlg.Close))
                               End Sub
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               Dim box As Form = Application.OpenForms.OfType(Of Form).LastOrDefault(Function(f) f.GetType.Name = "MessageBoxForm")
-                               If box Is Nothing Then Return
-                               asked = True
-                               box.Controls.OfType(Of Button).First(Function(b) b.Text = "Yes").PerformClick()
-                           End Sub
-        t.Start()
-        Dim result As DialogResult = dlg.ShowDialog()
-        t.Stop()
-        Assert.True(asked)
+        Assert.Equal(1, Dialogs.Answering(Nothing, Sub() result = dlg.ShowDialog()))
         Assert.Equal(DialogResult.OK, result)
     End Sub
 
