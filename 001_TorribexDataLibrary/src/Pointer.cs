@@ -103,7 +103,7 @@ namespace Torribex.DataLibrary
 		{
 			// On a 64-bit process ToInt32 throws OverflowException for an address that does not
 			// fit in 32 bits.
-			return ((IntPtr)ptr.ptr).ToInt32();
+			return ptr.ptr.ToInt32();
 		}
 		/// <summary>
 		/// Implicitly casts an <see cref="Int32"/> to a <see cref="Pointer"/>.
@@ -335,7 +335,7 @@ namespace Torribex.DataLibrary
 			}
 			else
 			{
-				return (IntPtr)((Pointer)obj).ptr == ptr;
+				return ((Pointer)obj).ptr == ptr;
 			}
 		}
 		#endregion
@@ -408,12 +408,12 @@ namespace Torribex.DataLibrary
 			return this.ReadString(System.Text.Encoding.UTF8);
 		}
 		/// <overloads>
-		/// <summary>Reads the actual size a <see cref="String"/> from the unmanaged memory at a given destOffset.</summary>
+		/// <summary>Reads the actual size a <see cref="String"/> from the unmanaged memory at a given offset.</summary>
 		/// </overloads>
 		/// <summary>
-		/// Reads the actual size a <see cref="String"/> from the unmanaged memory at a given destOffset.
+		/// Reads the actual size a <see cref="String"/> from the unmanaged memory at a given offset.
 		/// </summary>
-		/// <param name="offset">The destOffset before reading.</param>
+		/// <param name="offset">The offset before reading.</param>
 		/// <returns>A <see cref="String"/>.</returns>
 		/// <remarks>This method uses <see cref="Encoding.UTF8"/> implicitly for unmanaged <see cref="T:System.Char"/>s.</remarks>
 		public string ReadString(int offset)
@@ -440,12 +440,12 @@ namespace Torribex.DataLibrary
 			return encoding.GetString(bytes);
 		}
 		/// <overloads>
-		/// <summary>Reads the actual size a <see cref="String"/> using the specified <see cref="Encoding"/> and at a given destOffset.</summary>
+		/// <summary>Reads the actual size a <see cref="String"/> using the specified <see cref="Encoding"/> and at a given offset.</summary>
 		/// </overloads>
 		/// <summary>
-		/// Reads the actual size a <see cref="String"/> using the specified <see cref="Encoding"/> and at a given destOffset.
+		/// Reads the actual size a <see cref="String"/> using the specified <see cref="Encoding"/> and at a given offset.
 		/// </summary>
-		/// <param name="offset">The destOffset of the string.</param>
+		/// <param name="offset">The offset of the string.</param>
 		/// <param name="encoding">The <see cref="Encoding"/> to read the string with.</param>
 		/// <returns>A <see cref="String"/>.</returns>
 		public string ReadString(int offset, Encoding encoding)
@@ -464,7 +464,7 @@ namespace Torribex.DataLibrary
 			this.WriteString(value, Encoding.UTF8);
 		}
 		/// <summary>
-		/// Writes a <see cref="String"/> to the unmanaged memory at the given destOffset.
+		/// Writes a <see cref="String"/> to the unmanaged memory at the given offset.
 		/// </summary>
 		/// <remarks>This method uses <see cref="Encoding.UTF8"/> implicitly for unmanaged <see cref="T:System.Char"/>s.</remarks>
 		public void WriteString(string value, int offset)
@@ -485,7 +485,7 @@ namespace Torribex.DataLibrary
 			Marshal.Copy(buffer, 0, this, buffer.Length);
 		}
 		/// <summary>
-		/// Writes a <see cref="String"/> to the unmanaged memory using the specified <see cref="Encoding"/> at the given destOffset.
+		/// Writes a <see cref="String"/> to the unmanaged memory using the specified <see cref="Encoding"/> at the given offset.
 		/// </summary>
 		public void WriteString(string value, int offset, Encoding encoding)
 		{

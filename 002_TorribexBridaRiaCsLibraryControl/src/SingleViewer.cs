@@ -37,7 +37,7 @@ namespace Torribex.BridaRia.CsLibrary.Controls.HexEditor
         {
             // BitConverter uses the machine's byte order, which is little-endian on Windows, so
             // big-endian mode works by reversing the chunk first.
-            float text = BitConverter.ToSingle(chunk, 0);
+            float value = BitConverter.ToSingle(chunk, 0);
             Brush brush;
             if (selected)
             {
@@ -48,7 +48,7 @@ namespace Torribex.BridaRia.CsLibrary.Controls.HexEditor
             else
                 brush = SystemBrushes.WindowText;
             using (Font font = new Font("Courier New", 10))
-                graphics.DrawString(text.ToString(), font, brush, position);
+                graphics.DrawString(value.ToString(), font, brush, position);
         }
 
         #endregion

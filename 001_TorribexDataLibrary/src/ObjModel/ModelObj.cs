@@ -8,7 +8,7 @@ namespace Torribex.DataLibrary.ObjModel
 	/// </summary>
 	public class ModelObj
 	{
-		public Collection<ModeObjCommand> Data
+		public Collection<ModelObjCommand> Data
 		{
 			get;
 			private set;
@@ -20,11 +20,11 @@ namespace Torribex.DataLibrary.ObjModel
 		/// </summary>
 		public ModelObj(string text)
 		{
-			this.Data = new Collection<ModeObjCommand>();
+			this.Data = new Collection<ModelObjCommand>();
 
 			foreach (string line in text.Split(MaterialMtlCommand.NewLine, StringSplitOptions.RemoveEmptyEntries))
 			{
-				ModeObjCommand command = new ModeObjCommand(line);
+				ModelObjCommand command = new ModelObjCommand(line);
 				if (command.Name.Length > 0 || command.ArgumentString.Length > 0)
 				{
 					this.Data.Add(command);

@@ -140,7 +140,7 @@ namespace Torribex.DataLibrary.ObjModel
 		/// </summary>
 		public ModelObjCaps(ModelObj model)
 		{
-			foreach (ModeObjCommand command in model.Data)
+			foreach (ModelObjCommand command in model.Data)
 			{
 				switch (command.Instruction)
 				{
@@ -181,21 +181,21 @@ namespace Torribex.DataLibrary.ObjModel
 						// by adding two and halving it, so CsTypes is read as pairs of entries per
 						// type; a name not found gives index -1, which maps to zero and matches
 						// none of the cases below.
-						switch ((ModeObjCstype)((Array.IndexOf(ModeObjCommand.CsTypes, cstype) + 2) / 2))
+						switch ((ModelObjCstype)((Array.IndexOf(ModelObjCommand.CsTypes, cstype) + 2) / 2))
 						{
-							case ModeObjCstype.bezier:
+							case ModelObjCstype.bezier:
 								this.RequiresCstypeBezier = true;
 								break;
-							case ModeObjCstype.bmatrix:
+							case ModelObjCstype.bmatrix:
 								this.RequiresCstypeBmatrix = true;
 								break;
-							case ModeObjCstype.bspline:
+							case ModelObjCstype.bspline:
 								this.RequiresCstypeBspline = true;
 								break;
-							case ModeObjCstype.cardinal:
+							case ModelObjCstype.cardinal:
 								this.RequiresCstypeCardinal = true;
 								break;
-							case ModeObjCstype.taylor:
+							case ModelObjCstype.taylor:
 								this.RequiresCstypeTaylor = true;
 								break;
 						}

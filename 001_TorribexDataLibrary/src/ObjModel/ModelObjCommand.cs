@@ -5,12 +5,12 @@ namespace Torribex.DataLibrary.ObjModel {
     /// <summary>
     /// Represents an obj instruction; a line is parsed as MaterialMtlCommand parses it.
     /// </summary>
-    public class ModeObjCommand {
+    public class ModelObjCommand {
         /// <summary>
-        /// Two entries per ModeObjCstype after none, in the enum's order: the name and its
+        /// Two entries per ModelObjCstype after none, in the enum's order: the name and its
         /// capitalised form, e.g. "bmatrix", "Bmatrix", "bezier", "Bezier".
         /// </summary>
-        internal static String[] CsTypes = Enum.GetNames(typeof(ModeObjCstype)).Skip(1).SelectMany(n => new[] { n, char.ToUpper(n[0]) + n.Substring(1) }).ToArray();
+        internal static String[] CsTypes = Enum.GetNames(typeof(ModelObjCstype)).Skip(1).SelectMany(n => new[] { n, char.ToUpper(n[0]) + n.Substring(1) }).ToArray();
         /// <summary>
         /// The keyword of the instruction
         /// </summary>
@@ -30,7 +30,7 @@ namespace Torribex.DataLibrary.ObjModel {
         /// <summary>
         /// Initializes an Obj Command from a .obj line
         /// </summary>
-        public ModeObjCommand(String line) {
+        public ModelObjCommand(String line) {
             String Name, ArgumentString;
             MaterialMtlCommand.FromLine(line, out Name, out ArgumentString);
             this.Name = Name;
@@ -58,7 +58,7 @@ namespace Torribex.DataLibrary.ObjModel {
         vp,
         /// <summary>
         /// Curve and surface statements such as deg, bmat and step apply to the free-form type
-        /// named by cstype. The allowed cstype values are listed in ModeObjCstype.
+        /// named by cstype. The allowed cstype values are listed in ModelObjCstype.
         /// </summary>
         cstype,
         deg,
@@ -102,7 +102,7 @@ namespace Torribex.DataLibrary.ObjModel {
     /// <summary>
     /// Enumeration of all valid .obj cstype mode
     /// </summary>
-    public enum ModeObjCstype {
+    public enum ModelObjCstype {
         /// <summary>
         /// No type specified.
         /// </summary>
