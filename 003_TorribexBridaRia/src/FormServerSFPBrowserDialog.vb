@@ -17,8 +17,8 @@ Public Class FormServerSFPBrowserDialog
 
     Private finished As Boolean = False
     Private excep As Exception = Nothing
-    Private data As Torribex.BridaRia.PatchUploader.Entry()
-    Private data2 As Torribex.BridaRia.PatchUploader.NewSzsFilePatch
+    Private entries As Torribex.BridaRia.PatchUploader.Entry()
+    Private patch As Torribex.BridaRia.PatchUploader.NewSzsFilePatch
 
     Public Sub DownloadList()
 
@@ -54,7 +54,7 @@ Public Class FormServerSFPBrowserDialog
 
     Private Sub AsyncCallDownloadList()
         Try
-            data = FormMain.svc.RetreiveList
+            entries = FormMain.svc.RetreiveList
         Catch ex As Exception
             excep = ex
         End Try
@@ -93,7 +93,7 @@ Public Class FormServerSFPBrowserDialog
 
     Private Sub AsyncCallDownloadFile(ByVal o As Object)
         Try
-            data2 = FormMain.svc.RetreiveN(CInt(o))
+            patch = FormMain.svc.RetreiveN(CInt(o))
         Catch ex As Exception
             excep = ex
         End Try
@@ -101,11 +101,11 @@ Public Class FormServerSFPBrowserDialog
         finished = True
     End Sub
 
-    Private Sub Dialog4_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormServerSFPBrowserDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             DownloadList()
-            For Each e1 As Torribex.BridaRia.PatchUploader.Entry In data
-                EntryBindingSource.Add(e1)
+            For Each entry As Torribex.BridaRia.PatchUploader.Entry In entries
+                EntryBindingSource.Add(entry)
             Next
         Catch ex As Exception
             MsgBox("Error retreiving entries." & vbCr & ex.Message)
@@ -126,7 +126,7 @@ Public Class FormServerSFPBrowserDialog
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Cleared first, since loading adds entries to the existing list.
         EntryBindingSource.Clear()
-        Dialog4_Load(Nothing, Nothing)
+        FormServerSFPBrowserDialog_Load(Nothing, Nothing)
     End Sub
 
     Private Sub DownloadToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DownloadToolStripMenuItem.Click, Button2.Click
@@ -138,8 +138,7 @@ Public Class FormServerSFPBrowserDialog
             ' The row position is sent as the server index, so the grid order must match the
             ' server list.
             DownloadFile(EntryBindingSource.Position)
-            Dim SFP As PatchUploader.NewSzsFilePatch = data2
-            Call SZSPatch.Save(SFP, sfd.FileName)
+            Call SZSPatch.Save(patch, sfd.FileName)
         Catch ex As Exception
             MsgBox("Download failed." & vbCr & ex.Message, MsgBoxStyle.Critical)
         End Try
@@ -150,7 +149,7 @@ Public Class FormServerSFPBrowserDialog
         ' Deletes by row position, then reloads the list because the later positions shift.
         FormMain.svc.Delete(EntryBindingSource.Position)
         EntryBindingSource.Clear()
-        Dialog4_Load(Nothing, Nothing)
+        FormServerSFPBrowserDialog_Load(Nothing, Nothing)
     End Sub
 
 End Class

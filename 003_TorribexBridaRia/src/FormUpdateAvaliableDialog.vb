@@ -21,13 +21,13 @@ Public Class FormUpdateAvaliableDialog
     ''' Label1's resource text needs a {0} placeholder for the version, and formatting must follow
     ''' InitializeComponent, which loads that text.
     ''' </summary>
-    Sub New(ByVal v As String)
+    Sub New(ByVal version As String)
 
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        Label1.Text = String.Format(Label1.Text, v)
+        Label1.Text = String.Format(Label1.Text, version)
         Text = My.Application.Info.Title
 
         AddHandler Load, AddressOf UpdateAvaliableDialog_Load

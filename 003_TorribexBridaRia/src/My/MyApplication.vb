@@ -37,8 +37,8 @@ Namespace My
                                     loading.StartPosition = FormStartPosition.CenterScreen
                                     loading.Show()
                                     My.Application.DoEvents()
-                                    Dim aa = New List(Of String)(svc.GetFiles)
-                                    Dim totalSize As UInteger : For Each s In aa
+                                    Dim files = New List(Of String)(svc.GetFiles)
+                                    Dim totalSize As UInteger : For Each s In files
                                         Dim size = UInt32.Parse(s.Split("|")(1), Globalization.NumberStyles.HexNumber)
                                         totalSize += size
                                     Next
@@ -46,12 +46,10 @@ Namespace My
                                     Dim chunkTimes = New Integer(15) {}
                                     Dim pointer = 0
                                     Dim dataDone As UInteger
-                                    For Each sx In aa
-                                        Dim s As String
-                                        Dim fn = sx.Split("|")(0)
-                                        Dim sxs = UInt32.Parse(sx.Split("|")(1), Globalization.NumberStyles.HexNumber)
-                                        s = fn
-                                        loading.Label2.Text = $"{If(s.EndsWith(".yaz0"), s.Substring(0, s.Length - 5), s)} ({CDbl(sxs) / 1024:########0.00}KB)"
+                                    For Each entry In files
+                                        Dim fileName = entry.Split("|")(0)
+                                        Dim fileSize = UInt32.Parse(entry.Split("|")(1), Globalization.NumberStyles.HexNumber)
+                                        loading.Label2.Text = $"{If(fileName.EndsWith(".yaz0"), fileName.Substring(0, fileName.Length - 5), fileName)} ({CDbl(fileSize) / 1024:########0.00}KB)"
                                         Dim c = 0
                                         Dim ms As New MemoryStream
                                         Dim chunk() As Byte
@@ -62,7 +60,7 @@ Namespace My
                                                 loading.Label3.Text = $"{rate:######0.00}KBps"
                                             End If
                                             chunkTimes(pointer) = Environment.TickCount
-                                            chunk = svc.GetFile(fn, c)
+                                            chunk = svc.GetFile(fileName, c)
                                             loading.ProgressBar1.Value = ((dataDone + (c * &H1000)) / totalSize) * 100
                                             ms.Write(chunk, 0, chunk.Length)
                                             My.Application.DoEvents()
@@ -77,14 +75,14 @@ Namespace My
                                             'decode yaz0
                                             chunk = SZS.decodeAll(chunk, chunk.Length)
                                             'de-uglify
-                                            If fn.ToLower.EndsWith(".yaz0") Then fn = fn.Substring(0, fn.Length - 5)
+                                            If fileName.ToLower.EndsWith(".yaz0") Then fileName = fileName.Substring(0, fileName.Length - 5)
                                         End If
                                         Try
                                             Dim basePath = Path.GetFullPath(d.FullName)
                                             If Not basePath.EndsWith(Path.DirectorySeparatorChar.ToString) Then basePath &= Path.DirectorySeparatorChar.ToString
-                                            Dim target = Path.GetFullPath(Path.Combine(basePath, fn))
+                                            Dim target = Path.GetFullPath(Path.Combine(basePath, fileName))
                                             If Not target.StartsWith(basePath, StringComparison.OrdinalIgnoreCase) Then
-                                                Throw New IOException("Invalid file name: " & fn)
+                                                Throw New IOException("Invalid file name: " & fileName)
                                             End If
                                             Dim f = New FileStream(target, FileMode.Create)
                                             f.Write(chunk, 0, chunk.Length)
@@ -94,11 +92,11 @@ Namespace My
                                             Environment.Exit(&H3F)
                                         End Try
                                         Thread.Sleep(100)
-                                        dataDone += sxs
+                                        dataDone += fileSize
                                     Next
                                     loading.Close()
                                     My.Application.DoEvents()
-                                    Dim psi = Process.Start(d.FullName & "/setup.exe")
+                                    Process.Start(d.FullName & "/setup.exe")
                                     Environment.Exit(&H83)
                                 Catch ex As Exception
                                     MessageBox.Show(ex.Message)
