@@ -120,12 +120,9 @@ Public Class FormUSBGecko
                 Exit Sub
             End If
 
-            Dim dataGecko As New List(Of SZSData)
-
             Try
                 Form.curFileData = courseData
-                dataGecko = SZS.LoadFile(courseData, Form.curFileInfo, Form)
-                Form.data = dataGecko
+                Form.data = SZS.LoadFile(courseData, Form.curFileInfo, Form)
                 Form.isRam = True
                 Form.fileHasChanged = True
                 Form.ImportNetsafePatchToolStripMenuItem.Enabled = True
@@ -261,8 +258,7 @@ Public Class FormUSBGecko
 
             Me.Enabled = False
 
-            Dim jsItem = FilesListBox.SelectedItem
-            Dim item As String = jsItem.ToString.Substring(2, 8)
+            Dim item As String = FilesListBox.SelectedItem.ToString.Substring(2, 8)
             Dim start As UInt32 = UInt32.Parse(item, Globalization.NumberStyles.HexNumber) - &H90000000UI
             Dim size As UInt32 = BitEndian.BigUInt32(data, start + 4)
             Dim dataChunk(size - 1) As Byte
@@ -283,8 +279,7 @@ Public Class FormUSBGecko
 
     Private Sub OpenButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenButton.Click, OpenToolStripMenuItem.Click
         Try
-            Dim jsItem = FilesListBox.SelectedItem
-            Dim item As String = jsItem.ToString.Substring(2, 8)
+            Dim item As String = FilesListBox.SelectedItem.ToString.Substring(2, 8)
             ' Unlike extract, this keeps the absolute address, because it reads live memory again
             ' instead of the snapshot.
             Dim start As UInt32 = UInt32.Parse(item, Globalization.NumberStyles.HexNumber)
@@ -297,7 +292,6 @@ Public Class FormUSBGecko
             Dim ending As UInt32
 
             USBGeckoWrapper.usbgecko.Pause()
-            Dim i As Integer = 0
 
             check = USBGeckoWrapper.usbgecko.ReadMemory(start, start + 32)
             ' After this, start is the data address. The header checks still use offsets in check.
@@ -333,12 +327,9 @@ Public Class FormUSBGecko
                 Exit Sub
             End If
 
-            Dim data As New List(Of SZSData)
-
             Try
                 Form.curFileData = filedata
-                data = SZS.LoadFile(filedata, Form.curFileInfo, Form)
-                Form.data = data
+                Form.data = SZS.LoadFile(filedata, Form.curFileInfo, Form)
                 Form.isRam = True
                 Form.fileHasChanged = True
                 Form.ImportNetsafePatchToolStripMenuItem.Enabled = True
