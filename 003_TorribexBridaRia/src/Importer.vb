@@ -6,73 +6,73 @@ Module Importer
     ''' </summary>
     Public Function ImportCMPR(ByVal col() As Color) As Byte()
         Dim outstream(0 To 31) As Byte
-        Dim tmp(0 To 15) As Color
+        Dim block(0 To 15) As Color
         Dim i As Int32 = 0, x As Int32 = 0, y As Int32 = 0
 
         For y = 0 To 3
             For x = 0 To 3
-                tmp(i) = col(x + (y * 8)) : i += 1
+                block(i) = col(x + (y * 8)) : i += 1
             Next
         Next
 
-        ImportCMPRBlock(tmp).CopyTo(outstream, 0)
+        ImportCMPRBlock(block).CopyTo(outstream, 0)
         i = 0
 
         For y = 0 To 3
             For x = 4 To 7
-                tmp(i) = col(x + (y * 8)) : i += 1
+                block(i) = col(x + (y * 8)) : i += 1
             Next
         Next
 
-        ImportCMPRBlock(tmp).CopyTo(outstream, 8)
+        ImportCMPRBlock(block).CopyTo(outstream, 8)
         i = 0
 
         For y = 4 To 7
             For x = 0 To 3
-                tmp(i) = col(x + (y * 8)) : i += 1
+                block(i) = col(x + (y * 8)) : i += 1
             Next
         Next
 
-        ImportCMPRBlock(tmp).CopyTo(outstream, 16)
+        ImportCMPRBlock(block).CopyTo(outstream, 16)
         i = 0
 
         For y = 4 To 7
             For x = 4 To 7
-                tmp(i) = col(x + (y * 8)) : i += 1
+                block(i) = col(x + (y * 8)) : i += 1
             Next
         Next
 
-        ImportCMPRBlock(tmp).CopyTo(outstream, 24)
+        ImportCMPRBlock(block).CopyTo(outstream, 24)
         Return outstream
 
     End Function
 
     Private Function ImportCMPRBlock(ByVal col() As Color) As Byte()
         Dim outstream(0 To 7) As Byte
-        Dim R As Int32 = 0, G As Int32 = 0, B As Int32 = 0, Rt As Int32 = &HFF, Gt As Int32 = &HFF, Bt As Int32 = &HFF, At As Int32 = &HFF
+        Dim maxR As Int32 = 0, maxG As Int32 = 0, maxB As Int32 = 0, minR As Int32 = &HFF, minG As Int32 = &HFF, minB As Int32 = &HFF, minA As Int32 = &HFF
 
         ' Find the extent of the color block bounds. The line between these two will be the transform.
         For Each c As Color In col
-            If c.R < Rt Then
-                Rt = c.R
+            If c.R < minR Then
+                minR = c.R
             End If
-            If c.R > R Then
-                R = c.R
+            If c.R > maxR Then
+                maxR = c.R
             End If
-            If c.G < Gt Then
-                Gt = c.G
+            If c.G < minG Then
+                minG = c.G
             End If
-            If c.G > G Then
-                G = c.G
+            If c.G > maxG Then
+                maxG = c.G
             End If
-            If c.B < Bt Then
-                Bt = c.B
+            If c.B < minB Then
+                minB = c.B
             End If
-            If c.B > B Then
-                B = c.B
+            If c.B > maxB Then
+                maxB = c.B
             End If
-            If c.A < At Then
-                At = c.A
+            If c.A < minA Then
+                minA = c.A
             End If
         Next
 
@@ -88,10 +88,10 @@ Module Importer
 
         ' Opaque mode stores the per-channel maximum first, giving four colours: the two endpoints
         ' and two derived from them.
-        If (At > 128) Then
+        If (minA > 128) Then
             ' determine 1/3 and 2/3 points along line between.
-            c1 = Color.FromArgb(R, G, B)
-            c2 = Color.FromArgb(Rt, Gt, Bt)
+            c1 = Color.FromArgb(maxR, maxG, maxB)
+            c2 = Color.FromArgb(minR, minG, minB)
 
             ' red
             r2 = c1.R - ((CInt(c1.R) - c2.R) / 3)
@@ -143,10 +143,10 @@ Module Importer
             c4 = Color.FromArgb(r2, g2, b2)
         Else
             ' determine 1/3 and 2/3 points along line between.
-            c2 = Color.FromArgb(R, G, B)
+            c2 = Color.FromArgb(maxR, maxG, maxB)
             ' Endpoints are stored min first here, so the first 565 value is never greater than
             ' the second; this selects the three-colour mode where index 3 is transparent.
-            c1 = Color.FromArgb(Rt, Gt, Bt)
+            c1 = Color.FromArgb(minR, minG, minB)
 
             ' Midpoint of the endpoints: min 50, max 200 gives 50-(-150)/2 = 125.
             r2 = c1.R - ((CInt(c1.R) - c2.R) / 2)
@@ -176,13 +176,13 @@ Module Importer
         End If
 
 
-        BitConverter.GetBytes(From565(c1)).CopyTo(outstream, 0)
-        BitConverter.GetBytes(From565(c2)).CopyTo(outstream, 2)
+        BitConverter.GetBytes(To565(c1)).CopyTo(outstream, 0)
+        BitConverter.GetBytes(To565(c2)).CopyTo(outstream, 2)
 
-        Dim A1 As Int32
-        Dim A2 As Int32
-        Dim A3 As Int32
-        Dim A4 As Int32
+        Dim dist1 As Int32
+        Dim dist2 As Int32
+        Dim dist3 As Int32
+        Dim dist4 As Int32
 
         Dim offset As Int32 = 0
         Dim index As Int32 = 4
@@ -193,20 +193,20 @@ Module Importer
             If c.A < 128 Then
                 outstream(index) = outstream(index) Or &H3 << ((3 - offset) * 2)
             Else
-                A1 = Dist(c, c1)
-                A2 = Dist(c, c2)
-                A3 = Dist(c, c3)
-                A4 = Dist(c, c4)
+                dist1 = Dist(c, c1)
+                dist2 = Dist(c, c2)
+                dist3 = Dist(c, c3)
+                dist4 = Dist(c, c4)
 
                 ' Only the three-colour branch makes c4 transparent; this keeps opaque pixels from
                 ' choosing it.
                 If (c4.A < 128) Then
-                    A4 = Int32.MaxValue
+                    dist4 = Int32.MaxValue
                 End If
 
                 ' Two bits per pixel, first pixel in the top bits of byte 4, four pixels per byte
                 ' through byte 7.
-                outstream(index) = outstream(index) Or Lowest(A1, A2, A3, A4) << ((3 - offset) * 2)
+                outstream(index) = outstream(index) Or Lowest(dist1, dist2, dist3, dist4) << ((3 - offset) * 2)
             End If
 
             offset += 1
@@ -247,7 +247,7 @@ Module Importer
         Return da + dr + dg + db
     End Function
 
-    Public Function From565(ByVal c As Color) As UInt16
+    Public Function To565(ByVal c As Color) As UInt16
         ' Scales 0..255 to 0..32; 255 yields 32, which the clamp turns into 31. 128 yields 16.
         Dim red As Int32 = CInt(c.R * (&H20 / &HFF))
         Dim green As Int32 = CInt(c.G * (&H40 / &HFF))
@@ -272,11 +272,11 @@ Module Importer
         End If
 
 
-        Dim _5A3 As UInt16 = red << 11 Or green << 5 Or blue
-        Return LUT.Swap16(_5A3)
+        Dim rgb565 As UInt16 = red << 11 Or green << 5 Or blue
+        Return LUT.Swap16(rgb565)
     End Function
 
-    Public Function From5A3(ByVal c As Color) As UInt16
+    Public Function To5A3(ByVal c As Color) As UInt16
         ' 255 scales to 8 and is clamped to 7; 200 gives 6.
         Dim alpha As Int32 = CInt(c.A * (8 / &HFF))
         If alpha > 7 Then
@@ -335,13 +335,13 @@ Module Importer
                 i = &HF
             End If
 
-            Dim red As Int32 = CInt(c.A * (&H10 / &HFF))
-            If red > &HF Then
-                red = &HF
+            Dim alpha As Int32 = CInt(c.A * (&H10 / &HFF))
+            If alpha > &HF Then
+                alpha = &HF
             End If
 
             ' Alpha in the high nibble, intensity in the low nibble.
-            dst(offset) = CType(red << 4 Or i, Byte)
+            dst(offset) = CType(alpha << 4 Or i, Byte)
             offset += 1
         Next
         Return dst
@@ -353,10 +353,10 @@ Module Importer
         For Each c As Color In src
             Dim i As Int32 = CInt(((CInt(c.R) + c.B + c.G) / 3))
 
-            Dim red As Int32 = c.A
+            Dim alpha As Int32 = c.A
 
             ' Two bytes per colour, alpha first then intensity; the average never exceeds 255.
-            dst(offset) = CType(red, Byte)
+            dst(offset) = CType(alpha, Byte)
             dst(offset + 1) = CType(i, Byte)
             offset += 2
         Next
@@ -369,12 +369,12 @@ Module Importer
         Dim offset As Int32 = 0
         Dim nybble As Int32 = 0
         For Each c As Color In src
-            Dim red As Int32 = CInt(((CInt(c.R) + c.B + c.G) / 3) * (&H10 / &HFF))
-            If red > &HF Then
-                red = &HF
+            Dim intensity As Int32 = CInt(((CInt(c.R) + c.B + c.G) / 3) * (&H10 / &HFF))
+            If intensity > &HF Then
+                intensity = &HF
             End If
             ' Relies on the new array being zero so the OR only adds bits.
-            dst(offset) = CType(CType(red << ((1 - nybble) * 4), Byte) Or dst(offset), Byte)
+            dst(offset) = CType(CType(intensity << ((1 - nybble) * 4), Byte) Or dst(offset), Byte)
             nybble += 1
             If nybble = 2 Then
                 nybble = 0
@@ -400,7 +400,7 @@ Module Importer
         Dim dst() As Byte = New Byte(0 To (src.Length * 2) - 1) {}
         Dim offset As Int32 = 0
         For Each c As Color In src
-            BitConverter.GetBytes(From565(c)).CopyTo(dst, offset)
+            BitConverter.GetBytes(To565(c)).CopyTo(dst, offset)
             offset += 2
         Next
         Return dst
@@ -410,7 +410,7 @@ Module Importer
         Dim dst() As Byte = New Byte(0 To (src.Length * 2) - 1) {}
         Dim offset As Int32 = 0
         For Each c As Color In src
-            BitConverter.GetBytes(From5A3(c)).CopyTo(dst, offset)
+            BitConverter.GetBytes(To5A3(c)).CopyTo(dst, offset)
             offset += 2
         Next
         Return dst

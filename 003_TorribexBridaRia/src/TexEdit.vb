@@ -7,7 +7,7 @@ Public Class TexEdit
     Public tex As Tex0
     Public tpl As TPL
     Dim isTpl As Boolean
-    Dim soleStrip1 As Bitmap
+    Dim shownBitmap As Bitmap
     Dim loaded As Boolean = False
     Dim zoom As Integer = 1
     Dim change As Boolean = False
@@ -71,14 +71,14 @@ Public Class TexEdit
 
         If isTpl Then
             tpl.Clean()
-            soleStrip1 = tpl.ToBitmap()
+            shownBitmap = tpl.ToBitmap()
         Else
             tex.Clean()
             ' Combo index 0 shows the full image, and index n shows layer n + 1.
             If ComboBox1.SelectedIndex = 0 Then
-                soleStrip1 = tex.ToBitmap()
+                shownBitmap = tex.ToBitmap()
             Else
-                soleStrip1 = tex.ToBitmapLayer(ComboBox1.SelectedIndex + 1)
+                shownBitmap = tex.ToBitmapLayer(ComboBox1.SelectedIndex + 1)
             End If
         End If
 
@@ -92,21 +92,21 @@ Public Class TexEdit
         End If
 
         Try
-            If soleStrip1 Is Nothing Then
+            If shownBitmap Is Nothing Then
                 render()
                 Exit Sub
             End If
 
-            Dim v As Graphics = Panel1.CreateGraphics
-            v.Clear(Color.Black)
-            v.CompositingQuality = Drawing2D.CompositingQuality.HighSpeed
+            Dim g As Graphics = Panel1.CreateGraphics
+            g.Clear(Color.Black)
+            g.CompositingQuality = Drawing2D.CompositingQuality.HighSpeed
 
             ' Scroll values are in zoomed pixels. Because LargeChange is 1, Maximum is the last
             ' reachable offset.
-            v.TranslateTransform(-HScrollBar1.Value, -VScrollBar1.Value)
+            g.TranslateTransform(-HScrollBar1.Value, -VScrollBar1.Value)
 
-            v.DrawImage(soleStrip1, 0, 0, soleStrip1.Width * zoom, soleStrip1.Height * zoom)
-            v.Dispose()
+            g.DrawImage(shownBitmap, 0, 0, shownBitmap.Width * zoom, shownBitmap.Height * zoom)
+            g.Dispose()
         Catch ex As Exception
             'lazy
         End Try
@@ -303,7 +303,7 @@ Public Class TexEdit
 
     End Sub
 
-    Public Shared Function EncodeImage(ByVal Bitmap As Bitmap, ByVal tpl As TPL, ByVal tex As Tex0, ByVal isTpl As Boolean, ByVal allZooms As Boolean, ByVal layer As Integer, ByVal progress As System.ComponentModel.ProgressChangedEventHandler) As Boolean
+    Public Shared Function EncodeImage(ByVal image As Bitmap, ByVal tpl As TPL, ByVal tex As Tex0, ByVal isTpl As Boolean, ByVal allZooms As Boolean, ByVal layer As Integer, ByVal progress As System.ComponentModel.ProgressChangedEventHandler) As Boolean
         Dim format As SZSImage.TextureFormat
 
         If isTpl Then
@@ -353,7 +353,7 @@ Public Class TexEdit
 
             ' Shifting right halves the size once per level, so a 256-wide texture at layer 2 is
             ' encoded at 64 wide.
-            Dim colArray As Color(,) = ToColorArray(Bitmap, w >> layer, h >> layer)
+            Dim colArray As Color(,) = ToColorArray(image, w >> layer, h >> layer)
 
             SZSImage.Encode(data, off, colArray, format)
             If allZooms = False Then
@@ -384,10 +384,10 @@ Public Class TexEdit
         'will resize with interpolation
         '
 
-        Dim wm As Double = Convert.ToDouble(image.Width / newWidth)
-        Dim hm As Double = Convert.ToDouble(image.Height / newHeight)
+        Dim wm As Double = image.Width / newWidth
+        Dim hm As Double = image.Height / newHeight
 
-        Dim red As Color(,) = New Color(newWidth - 1, newHeight - 1) {}
+        Dim colours As Color(,) = New Color(newWidth - 1, newHeight - 1) {}
 
         ' This is a box filter whose size is the scale ratio rounded up, centred on the source
         ' pixel. For 256 to 64, the ratio is 4 and the offsets run from -2 to 1, giving 16
@@ -448,11 +448,11 @@ Public Class TexEdit
                     B = 1.0R
                 End If
 
-                red(xi, yi) = Color.FromArgb(CInt(A * 255), CInt(R * 255), CInt(G * 255), CInt(B * 255))
+                colours(xi, yi) = Color.FromArgb(CInt(A * 255), CInt(R * 255), CInt(G * 255), CInt(B * 255))
             Next
         Next
 
-        Return red
+        Return colours
     End Function
 
     Private Sub ImportToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImportToolStripMenuItem1.Click
@@ -483,7 +483,7 @@ Public Class TexEdit
             ' The snapshot is taken before the encode replaces the data, so Undo restores the
             ' image as it was before the import.
             CaptureUndo()
-            soleStrip1 = Nothing
+            shownBitmap = Nothing
             If EncodeImage(b, tpl, tex, isTpl, allZooms, ComboBox1.SelectedIndex, AddressOf ProgressBar) = False Then
                 Exit Try
             End If

@@ -46,7 +46,7 @@ Public Class TextureTests
         Next
     End Sub
 
-    ''' <summary>tol is the format's step widened by Importer's rounding (From5A3 makes alphas from 223 up opaque).</summary>
+    ''' <summary>tol is the format's step widened by Importer's rounding (To5A3 makes alphas from 223 up opaque).</summary>
     <Theory>
     <InlineData(TextureFormat.I4, 20, False, True)>
     <InlineData(TextureFormat.I8, 1, False, True)>
