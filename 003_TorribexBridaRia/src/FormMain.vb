@@ -213,7 +213,7 @@ Public Class FormMain
 
     Private Sub ModelGeneratorToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ModelGeneratorToolStripMenuItem.Click
         Dim mdl As Mdl0 = TryCast(TreeView1.SelectedNode.Tag, Mdl0)
-        Dim dlg As New FormModelGenerator With {.IndexSpace = mdl.data.Length, .VertexSpace = mdl.data.Length, .tmpIndexSize = 2}
+        Dim dlg As New FormModelGenerator With {.IndexSpace = mdl.data.Length, .VertexSpace = mdl.data.Length, .IndexSize = 2}
         dlg.ShowDialog(Me)
     End Sub
 

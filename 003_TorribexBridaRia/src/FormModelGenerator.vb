@@ -13,7 +13,7 @@ Public Class FormModelGenerator
     Private cancel As Boolean = False
     Public IndexSpace As Integer
     Public VertexSpace As Integer
-    Public tmpIndexSize As Integer
+    Public IndexSize As Integer
     Public vMin As Microsoft.DirectX.Vector3
     Public vMax As Microsoft.DirectX.Vector3
 
@@ -47,16 +47,16 @@ Public Class FormModelGenerator
 
     Private Sub AddButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddButton.Click
 
-        Dim getImage As New OpenFileDialog
-        getImage.Filter = "Images (bmp, png, gif)|*.bmp; *.png; *.gif|All Files|*.*"
+        Dim imageDialog As New OpenFileDialog
+        imageDialog.Filter = "Images (bmp, png, gif)|*.bmp; *.png; *.gif|All Files|*.*"
 
-        If getImage.ShowDialog = Windows.Forms.DialogResult.Cancel Then
+        If imageDialog.ShowDialog = Windows.Forms.DialogResult.Cancel Then
             Exit Sub
         End If
 
         Dim image As Bitmap
         Try
-            image = CType(Bitmap.FromFile(getImage.FileName), Bitmap)
+            image = CType(Bitmap.FromFile(imageDialog.FileName), Bitmap)
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical)
             Exit Sub
@@ -74,17 +74,17 @@ Public Class FormModelGenerator
         OK_Button.Enabled = False
         CancelJobButton.Enabled = True
 
-        Dim tmpCull As Cull
+        Dim cullMode As Cull
 
         If CullNoneRadioButton.Checked Then
-            tmpCull = Cull.None
+            cullMode = Cull.None
         ElseIf CullClockwiseRadioButton.Checked Then
-            tmpCull = Cull.Clockwise
+            cullMode = Cull.Clockwise
         Else
-            tmpCull = Cull.CounterClockwise
+            cullMode = Cull.CounterClockwise
         End If
 
-        Dim print As New ModelGenerator.GeneratedModelLayer(image, AddressOf ProgressChange, tmpCull)
+        Dim layer As New ModelGenerator.GeneratedModelLayer(image, AddressOf ProgressChange, cullMode)
 
         If cancel Then
             image.Dispose()
@@ -94,19 +94,19 @@ Public Class FormModelGenerator
 
         image.Dispose()
 
-        model.Layers.Add(print)
+        model.Layers.Add(layer)
 
         Dim newIndexSpace As Integer = 0
 
-        Dim point As List(Of Integer)
-        For Each point In print.ExportIndicies
-            ' Each index list costs 3 plus its count times tmpIndexSize, e.g. 10 indices at size 2
+        Dim strip As List(Of Integer)
+        For Each strip In layer.ExportIndicies
+            ' Each index list costs 3 plus its count times IndexSize, e.g. 10 indices at size 2
             ' give 23 bytes.
-            newIndexSpace += 3 + (point.Count * tmpIndexSize)
+            newIndexSpace += 3 + (strip.Count * IndexSize)
         Next
 
         ' Each exported point costs 12 bytes, so 100 points take 1200.
-        Dim newVertexSpace As Integer = (print.ExportPoints.Count * 12)
+        Dim newVertexSpace As Integer = (layer.ExportPoints.Count * 12)
 
         ' These may go negative; OK then stays disabled.
         IndexSpace = IndexSpace - newIndexSpace
@@ -120,15 +120,15 @@ Public Class FormModelGenerator
 
         Dim counter As Integer = 0
 
-        Dim tmp As Decimal = size
+        Dim value As Decimal = size
 
         ' Exactly 1024 stays "1024b"; 1536 gives "1.5kb" and -2048 gives "-2kb".
-        While tmp > 1024 Or tmp < -1024
-            tmp /= 1024
+        While value > 1024 Or value < -1024
+            value /= 1024
             counter += 1
         End While
 
-        Return tmp.ToString("###0.###") & sizes(counter)
+        Return value.ToString("###0.###") & sizes(counter)
 
     End Function
 
@@ -197,8 +197,8 @@ Public Class FormModelGenerator
 
         ' The layer's space is given back as AddButton_Click counted it.
         Dim layer As ModelGenerator.GeneratedModelLayer = model.Layers(LayersListBox.SelectedIndex)
-        For Each point As List(Of Integer) In layer.ExportIndicies
-            IndexSpace += 3 + (point.Count * tmpIndexSize)
+        For Each strip As List(Of Integer) In layer.ExportIndicies
+            IndexSpace += 3 + (strip.Count * IndexSize)
         Next
         VertexSpace += layer.ExportPoints.Count * 12
 

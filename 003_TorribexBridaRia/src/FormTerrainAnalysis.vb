@@ -8,19 +8,18 @@ Public Class FormTerrainAnalysis
         ' Under Mono the Type cell's first edit would create the form's binding context, which
         ' rebinds the grid and ends that edit empty; the grid gets it now.
         TerrainDataGridView.BindingContext = BindingContext
-        For Each lTyp As String In SZSXml.kcltypes.Values
-            TypeColumn.Items.Add(lTyp)
+        For Each typeName As String In SZSXml.kcltypes.Values
+            TypeColumn.Items.Add(typeName)
         Next
         ' Each 16-byte record from pTrigs up to pOctree gives one UInt16 read at byte 14 of the
         ' record. Reading starts one record past pTrigs.
         Dim b() As Byte = kcl.fullData
-        Dim index As Integer = 2
-        Dim pTrigs As Integer = BitEndian.BigSInt32(kcl.header, index * 4)
+        Dim pTrigs As Integer = BitEndian.BigSInt32(kcl.header, 8)
         Dim pOctree As Integer = BitEndian.BigSInt32(kcl.data, 0)
-        Dim rgbts As List(Of UInt16) = New List(Of UInt16)
+        Dim flags As List(Of UInt16) = New List(Of UInt16)
         Dim i As Integer = &H10
         While i + pTrigs < pOctree
-            rgbts.Add(BitEndian.BigUInt16(b, pTrigs + i + 14))
+            flags.Add(BitEndian.BigUInt16(b, pTrigs + i + 14))
             i += &H10
         End While
         ' NumericUpDown.Value throws if a float read here falls outside the designer's ±1,000,000
@@ -29,7 +28,7 @@ Public Class FormTerrainAnalysis
         Me.yNumericUpDown.Value = BitEndian.BigFloat(b, &H18)
         Me.zNumericUpDown.Value = BitEndian.BigFloat(b, &H1C)
         ' The setter fills the grid, so it must run after InitializeComponent.
-        Values = rgbts
+        Values = flags
         ' kcl is only set here, after the Value assignments above. The Created checks in the
         ' ValueChanged handlers keep those assignments from writing to a null kcl.
         Me.kcl = kcl
@@ -130,13 +129,13 @@ Public Class FormTerrainAnalysis
     End Sub
 
     Private Sub TerrainDataGridView_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles TerrainDataGridView.CellValidating
-        Dim FormattedValue As UInt16
+        Dim parsed As UInt16
         Select Case (e.ColumnIndex)
             Case 3
                 Dim s As String = e.FormattedValue.ToString()
                 ' Cancelling keeps the user in the cell, so CellEndEdit's Parse never sees text
                 ' that is not hex.
-                If Not UInt16.TryParse(s, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, FormattedValue) Then
+                If Not UInt16.TryParse(s, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, parsed) Then
                     e.Cancel = True
                 End If
         End Select

@@ -64,7 +64,7 @@ Public Class ModelTests
     Public Sub AddingLayerLowersSpace(vertexSpace As Integer, ok As Boolean)
         Dim file As String = IO.Path.GetTempFileName
         Image3x2().Save(file, Imaging.ImageFormat.Png)
-        Using form As New FormModelGenerator With {.IndexSpace = 30, .VertexSpace = vertexSpace, .tmpIndexSize = 2}
+        Using form As New FormModelGenerator With {.IndexSpace = 30, .VertexSpace = vertexSpace, .IndexSize = 2}
             form.Show()
             Dialogs.Answering(file, AddressOf form.AddButton.PerformClick)
             Assert.Equal(0, form.IndexSpace)
