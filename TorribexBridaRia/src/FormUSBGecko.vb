@@ -1,7 +1,7 @@
 Imports UsbGeckoDotNet
 
 Public Class FormUSBGecko
-    Private Form As FormMain
+    Private mainForm As FormMain
     Private data As Byte()
     Private Sub PaintGradient(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Me.Paint
         ' The brush spans the whole form height even when only the clip rectangle is repainted, so
@@ -15,7 +15,7 @@ Public Class FormUSBGecko
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
 
-        Form = mainForm
+        Me.mainForm = mainForm
         ' Add any initialization after the InitializeComponent() call.
 
     End Sub
@@ -83,14 +83,14 @@ Public Class FormUSBGecko
                 Loop Until courseVarStart(0) = &H55 And courseVarStart(1) = &H44 And courseVarStart(16) = &H55 And courseVarStart(17) = &HAA And courseVarStart(18) = &H38 And courseVarStart(19) = &H2D Or i >= &HC
 
                 If Not (courseVarStart(0) = &H55 And courseVarStart(1) = &H44 And courseVarStart(16) = &H55 And courseVarStart(17) = &HAA And courseVarStart(18) = &H38 And courseVarStart(19) = &H2D) Then
-                    MessageBox.Show("No course was found loaded in the RAM", Form.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show("No course was found loaded in the RAM", mainForm.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     USBGeckoWrapper.usbgecko.Unfreeze()
                     Me.Enabled = True
                     Exit Sub
                 End If
             End If
             ' Records the header address, not the data address.
-            Form.ramLocation = start - &H10
+            mainForm.ramLocation = start - &H10
 
             ReDim courseSizeData(3)
             Array.Copy(courseVarStart, 4, courseSizeData, 0, 4)
@@ -101,7 +101,7 @@ Public Class FormUSBGecko
 
             ' Runs before the large read, so cancelling the close reads nothing and leaves
             ' curFileData untouched.
-            If Not Form.CloseCurrent() Then
+            If Not mainForm.CloseCurrent() Then
                 USBGeckoWrapper.usbgecko.Unfreeze()
                 Me.Enabled = True
                 Exit Sub
@@ -111,22 +111,22 @@ Public Class FormUSBGecko
             ending = start + CUInt(size)
 
             courseData = USBGeckoWrapper.usbgecko.ReadMemory(start, ending)
-            Form.curFileData = courseData
+            mainForm.curFileData = courseData
 
             If courseData Is Nothing Then
-                MessageBox.Show("Data could not be loaded.", Form.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("Data could not be loaded.", mainForm.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 USBGeckoWrapper.usbgecko.Unfreeze()
                 Me.Enabled = True
                 Exit Sub
             End If
 
             Try
-                Form.curFileData = courseData
-                Form.data = SZS.LoadFile(courseData, Form.curFileInfo, Form)
-                Form.isRam = True
-                Form.fileHasChanged = True
-                Form.ImportNetsafePatchToolStripMenuItem.Enabled = True
-                Form.LoadTree()
+                mainForm.curFileData = courseData
+                mainForm.data = SZS.LoadFile(courseData, mainForm.curFileInfo, mainForm)
+                mainForm.isRam = True
+                mainForm.fileHasChanged = True
+                mainForm.ImportNetsafePatchToolStripMenuItem.Enabled = True
+                mainForm.LoadTree()
             Catch ex As Exception
                 MsgBox("Input file error" & vbCr & ex.Message, MsgBoxStyle.Critical)
                 USBGeckoWrapper.usbgecko.Unfreeze()
@@ -297,19 +297,19 @@ Public Class FormUSBGecko
             ' After this, start is the data address. The header checks still use offsets in check.
             start += &H10
             If Not (check(0) = &H55 And check(1) = &H44 And check(16) = &H55 And check(17) = &HAA And check(18) = &H38 And check(19) = &H2D) Then
-                MessageBox.Show("No file was found loaded in the RAM", Form.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show("No file was found loaded in the RAM", mainForm.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 USBGeckoWrapper.usbgecko.Unfreeze()
                 Exit Sub
             End If
             Me.Enabled = False
-            Form.ramLocation = start - &H10
+            mainForm.ramLocation = start - &H10
 
             ReDim size(3)
             Array.Copy(check, 4, size, 0, 4)
             Array.Reverse(size)
             dataSize = BitConverter.ToInt32(size, 0)
 
-            If Not Form.CloseCurrent() Then
+            If Not mainForm.CloseCurrent() Then
                 USBGeckoWrapper.usbgecko.Unfreeze()
                 Me.Enabled = True
                 Exit Sub
@@ -318,22 +318,22 @@ Public Class FormUSBGecko
             ending = start + CUInt(dataSize)
 
             filedata = USBGeckoWrapper.usbgecko.ReadMemory(start, ending)
-            Form.curFileData = filedata
+            mainForm.curFileData = filedata
 
             If filedata Is Nothing Then
-                MessageBox.Show("Data could not be loaded.", Form.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("Data could not be loaded.", mainForm.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 USBGeckoWrapper.usbgecko.Unfreeze()
                 Me.Enabled = True
                 Exit Sub
             End If
 
             Try
-                Form.curFileData = filedata
-                Form.data = SZS.LoadFile(filedata, Form.curFileInfo, Form)
-                Form.isRam = True
-                Form.fileHasChanged = True
-                Form.ImportNetsafePatchToolStripMenuItem.Enabled = True
-                Form.LoadTree()
+                mainForm.curFileData = filedata
+                mainForm.data = SZS.LoadFile(filedata, mainForm.curFileInfo, mainForm)
+                mainForm.isRam = True
+                mainForm.fileHasChanged = True
+                mainForm.ImportNetsafePatchToolStripMenuItem.Enabled = True
+                mainForm.LoadTree()
             Catch ex As Exception
                 MsgBox("Input file error" & vbCr & ex.Message, MsgBoxStyle.Critical)
                 USBGeckoWrapper.usbgecko.Unfreeze()

@@ -31,15 +31,15 @@ Public Class TexEdit
         RedoToolStripMenuItem.Enabled = False
     End Sub
 
-    Public Sub New(ByVal txt As Tex0)
+    Public Sub New(ByVal texture As Tex0)
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        tex = txt
+        tex = texture
 
         'add zoom levels
-        For i As Integer = 1 To txt.ZoomLevels()
+        For i As Integer = 1 To texture.ZoomLevels()
             ComboBox1.Items.Add(Localization.GetString("ZoomLevel") & " " & i)
         Next
         ComboBox1.SelectedIndex = 0
@@ -48,12 +48,12 @@ Public Class TexEdit
         render()
     End Sub
 
-    Public Sub New(ByVal txt As TPL)
+    Public Sub New(ByVal texture As TPL)
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        tpl = txt
+        tpl = texture
         ComboBox1.Items.Add(Localization.GetString("ZoomLevel") & " 1")
         ' A TPL has a single level, so the selector is hidden.
         ComboBox1.Visible = False
