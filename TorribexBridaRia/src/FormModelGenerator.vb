@@ -96,14 +96,7 @@ Public Class FormModelGenerator
 
         model.Layers.Add(layer)
 
-        Dim newIndexSpace As Integer = 0
-
-        Dim strip As List(Of Integer)
-        For Each strip In layer.ExportIndicies
-            ' Each index list costs 3 plus its count times IndexSize, e.g. 10 indices at size 2
-            ' give 23 bytes.
-            newIndexSpace += 3 + (strip.Count * IndexSize)
-        Next
+        Dim newIndexSpace As Integer = IndexSpaceOf(layer)
 
         ' Each exported point costs 12 bytes, so 100 points take 1200.
         Dim newVertexSpace As Integer = (layer.ExportPoints.Count * 12)
@@ -115,6 +108,19 @@ Public Class FormModelGenerator
         UpdateUI()
 
     End Sub
+
+    ''' <summary>The index space a layer takes, which Add takes away and Remove gives back.</summary>
+    Private Function IndexSpaceOf(ByVal layer As ModelGenerator.GeneratedModelLayer) As Integer
+        Dim newIndexSpace As Integer = 0
+
+        Dim strip As List(Of Integer)
+        For Each strip In layer.ExportIndicies
+            ' Each index list costs 3 plus its count times IndexSize, e.g. 10 indices at size 2
+            ' give 23 bytes.
+            newIndexSpace += 3 + (strip.Count * IndexSize)
+        Next
+        Return newIndexSpace
+    End Function
 
     Public Shared Function FormatSize(ByVal size As Integer) As String
 
@@ -197,9 +203,7 @@ Public Class FormModelGenerator
 
         ' The layer's space is given back as AddButton_Click counted it.
         Dim layer As ModelGenerator.GeneratedModelLayer = model.Layers(LayersListBox.SelectedIndex)
-        For Each strip As List(Of Integer) In layer.ExportIndicies
-            IndexSpace += 3 + (strip.Count * IndexSize)
-        Next
+        IndexSpace += IndexSpaceOf(layer)
         VertexSpace += layer.ExportPoints.Count * 12
 
         ' The model is updated first because removing the list item changes SelectedIndex.
